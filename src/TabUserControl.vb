@@ -413,7 +413,7 @@ Public Class TabUserControl
         ' DataBlocks can be Nothing while the control is being built. The rate is then only shown,
         ' not stored.
         If Not DataBlocks Is Nothing Then
-            DataBlocks.Item(frmBlockSetup.CurrentSet).Frate = CType(ComboFastRate.Items(ComboFastRate.SelectedIndex), FRateType).Fvalue
+            DataBlocks(frmBlockSetup.CurrentSet).Frate = CType(ComboFastRate.Items(ComboFastRate.SelectedIndex), FRateType).Fvalue
         End If
 
         ' Any index from 1 up is a real rate. Going back to Disabled also forces Dive Log, so

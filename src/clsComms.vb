@@ -793,7 +793,7 @@ L0:
 		' if certain forms are up, impossible to generate an errormsg
 		For Each Form In My.Application.OpenForms
 			' While these forms are open, errors are cleared without any message.
-			If Form.Tag Is "Clock Form" Or Form.Tag Is "Sensors" Then
+			If Form.Tag Is "CLOCK" Or Form.Tag Is "CLOCKSET" Or Form.Tag Is "VIEWSENSORS" Then
 				txcommfault = False
 				rxcommfault = False
 				uarttimeout = False

@@ -298,7 +298,7 @@ Public Class clsIDBlock
             cComms.G_Tries = 0
             While True
                 frmMDIMain.MDIStatus.Text = "Reading ID Block information from Tag. ( Attempt " & cComms.G_Tries + 1 & " of " & 5 & " )"
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.GETID, 0, ID_BYTES, ClsComms.eMemLocation.Internal, ClsComms.CommsType.RetreivingData) = eCommsError.NoError Then
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.GETID, 0, ID_BYTES, ClsComms.eMemLocation.Internal, ClsComms.CommsType.RetreivingData) = ClsComms.CommsResponse.CommsOK Then
                     Exit While
                 End If
                 ' After each failed attempt the link is recalibrated at 115200 baud and the tag is
@@ -348,6 +348,12 @@ Public Class clsIDBlock
         pIDarray(valueindex) = CInt(pIDData(dataindex)) + (CInt(pIDData(dataindex + 1)) * 256) + (CInt(pIDData(dataindex + 2)) * 65536) + (CInt(pIDData(dataindex + 3)) * 16777216)
         Return (pIDarray(valueindex))
     End Function
+
+    Default Public ReadOnly Property IDElement(ByVal x As Integer) As Int32
+        Get
+            Return pIDarray(x)
+        End Get
+    End Property
 
     Public ReadOnly Property ExtensionBytes() As Int32
         Get

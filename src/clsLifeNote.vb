@@ -234,12 +234,12 @@ Public Class clsLifeNote
         ' stays 0.
         For x As Integer = 0 To cIDBlock.NoOfSensors - 1
             Select Case cLifeNote(x)
-                Case eSensorType.ACCEL_X_INT_STNDBY, eSensorType.ACCEL_Y_INT_STNDBY, eSensorType.ACCEL_Z_INT_STNDBY
+                Case eSensorType.eXaxis8bit, eSensorType.eYaxis8bit, eSensorType.eZaxis8bit
                     If cLifeNote.SensorEnabled(x) Then
                         pAcceltype = 8
                         Exit For
                     End If
-                Case eSensorType.GEE_X, eSensorType.GEE_Y, eSensorType.GEE_Z
+                Case eSensorType.eXaxis12bit, eSensorType.eYaxis12bit, eSensorType.eZaxis12bit
                     If cLifeNote.SensorEnabled(x) = True Then
                         pAcceltype = 12
                         Exit For

@@ -81,9 +81,9 @@ Public Class frmClockSet
         ' and refresh the displayed times.
         MyTimer.Stop()
 
-        ' The countdown only runs in MOSTAT mode. In any other mode the form stays open until it
+        ' The countdown only runs in User mode. In any other mode the form stays open until it
         ' is cancelled.
-        If G_HostMode = eHostMode.MOSTAT Then
+        If G_HostMode = eHostVersion.UserMode Then
             If chkInfoDelay.Checked Then
                 ' auto form closure cancelled by the user
             Else

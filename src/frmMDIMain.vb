@@ -852,6 +852,7 @@ Public Class frmMDIMain
         tmp = My.Settings.Restricted_access_tags
         If Not tmp.Contains(tag_no) Then
             tmp += "," + tag_no
+            My.Settings.Restricted_access_tags = tmp
             My.Settings.Save()
             My.Application.SaveMySettingsOnExit = True
             MessageBox.Show("Tag " + tag_no + " has been added to the restricted list")

@@ -99,7 +99,7 @@ Public Class frmMissionParameters
 
                 fmeMotionChip.Enabled = True
 
-            Case eTagType.G5I, eTagType.Sea_Horse
+            Case eTagType.G7, eTagType.G7_pDST
                 cmbGeeRange.Enabled = True
                 lblGeeRange.Enabled = True
                 lblGeeRange.BackColor = Color.White

@@ -295,6 +295,36 @@ Public Module mdGlobals
         Block_Downloaded = 7
     End Enum
 
+    Public Enum eDownload
+        BlockSize = eMemMapCodes.Needs_Download
+        BufferSize = eMemMapCodes.Needs_Download
+        SectorsSector = eMemMapCodes.Block_Downloaded
+    End Enum
+
+    Public Enum G_BaudRates
+        br115200 = 115200
+    End Enum
+
+    Public Enum eAccelType
+        NotEnabled = 0
+        OneBytePerAxisMode = 8
+        TwoBytesPerAxisMode = 12
+    End Enum
+
+    Public Enum eMMA_Grange
+        G2_0 = 0
+        G4_0 = 16
+        G8_0 = 32
+        G24_0 = 48
+    End Enum
+
+    Public Enum eMMA_GyroYawRates
+        YawRate500 = 0
+        YawRate1000 = 4
+        YawRate2000 = 8
+        YawRate4000 = 12
+    End Enum
+
     Public Enum eDiaryType
         eDeploy = &H8
         eDownload = &H9
@@ -540,3 +570,14 @@ Public Module mdGlobals
         End Sub
     End Class
 End Module
+
+Namespace Tx
+    ''' <summary>
+    ''' Life-note slots of Gee X, Y and Z, the same in both life-note templates.
+    ''' </summary>
+    Public Enum eSDATA_Config
+        GravX = 5
+        GravY = 6
+        GravZ = 7
+    End Enum
+End Namespace
