@@ -1,0 +1,174 @@
+' Test helpers: one thread for every Windows Forms call (WinForms under Mono is not safe from a
+' second thread), an answerer for the modal boxes the program raises, the tag stand-in started
+' through stubs/tag.sh, and the program's main window started as the application framework
+' starts it.
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Ui
+    Private ReadOnly pQueue As New BlockingCollection(Of Action)
+    Private pThread As Thread
+
+    ''' <summary>Runs work on the UI thread and waits for it; a failure is rethrown here.</summary>
+    Public Sub Run(ByVal work As Action)
+        If pThread Is Nothing Then
+            pThread = New Thread(Sub()
+                                     For Each item As Action In pQueue.GetConsumingEnumerable()
+                                         item()
+                                     Next
+                                 End Sub)
+            pThread.IsBackground = True
+            pThread.SetApartmentState(ApartmentState.STA)
+            pThread.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim
+            pQueue.Add(Sub()
+                           Try
+                               Dialogs.Watch()
+                               work()
+                           Catch ex As Exception
+                               failure = ex
+                           End Try
+                           done.Set()
+                       End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Pumps messages until the condition holds; False if it did not within the time.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 15) As Boolean
+        Dim limit As DateTime = DateTime.Now.AddSeconds(seconds)
+        Do Until condition()
+            If DateTime.Now > limit Then Return False
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        Return True
+    End Function
+
+    Public Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+End Module
+
+''' <summary>
+''' Answers modal forms as they open. Each queued answer is offered every modal form in turn and
+''' used once, when it returns True; any other box is closed with its OK or Yes button, and its
+''' text is kept in Seen.
+''' </summary>
+Public Module Dialogs
+    Public ReadOnly Answers As New List(Of Func(Of Form, Boolean))
+    Public ReadOnly Seen As New List(Of String)
+    Private WithEvents pTimer As System.Windows.Forms.Timer
+
+    Public Sub Watch()
+        If pTimer IsNot Nothing Then Exit Sub
+        pTimer = New System.Windows.Forms.Timer With {.Interval = 50}
+        pTimer.Start()
+    End Sub
+
+    Public Sub Answer(ByVal answer As Func(Of Form, Boolean))
+        Answers.Add(answer)
+    End Sub
+
+    Private Sub pTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles pTimer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            Dim taken As Func(Of Form, Boolean) = Answers.FirstOrDefault(Function(a) a(f))
+            If taken IsNot Nothing Then
+                Answers.Remove(taken)
+            Else
+                Seen.Add(f.Text & ": " & MessageOf(f))
+                If Not Click(f, "OK", "&OK", "Yes", "&Yes") Then f.Close()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Clicks the first button of the form whose text is one of the names.</summary>
+    Public Function Click(ByVal f As Control, ParamArray names() As String) As Boolean
+        For Each c As Control In f.Controls
+            If TypeOf c Is Button AndAlso names.Contains(c.Text) Then
+                CType(c, Button).PerformClick()
+                Return True
+            End If
+            If Click(c, names) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>The text of a message box, which Mono draws itself rather than in a label.</summary>
+    Public Function MessageOf(ByVal f As Form) As String
+        For Each field As FieldInfo In f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
+            If field.FieldType Is GetType(String) AndAlso field.Name.ToLower().Contains("text") Then
+                Return CStr(field.GetValue(f))
+            End If
+        Next
+        Return ""
+    End Function
+End Module
+
+''' <summary>The tag stand-in, run by stubs/tag.sh on a fresh state file (a virgin tag).</summary>
+Public Module TagStandIn
+    Public Const Port As String = "/dev/ttyUSB0"
+
+    Public ReadOnly Property Root As String
+        Get
+            Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+            Do Until File.Exists(Path.Combine(dir, "stubs", "tag.sh"))
+                dir = Path.GetDirectoryName(dir.TrimEnd("/"c))
+            Loop
+            Return dir
+        End Get
+    End Property
+
+    Public Function Start(Optional ByVal state As String = Nothing) As String
+        [Stop]()
+        If state Is Nothing Then state = Path.Combine(Path.GetTempPath(), "tag-" & Guid.NewGuid().ToString("N") & ".bin")
+        Script("start", state)
+        Return state
+    End Function
+
+    Public Sub [Stop]()
+        Script("stop")
+    End Sub
+
+    Private Sub Script(ParamArray args() As String)
+        Dim p As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(Root, "stubs", "tag.sh") & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False})
+        p.WaitForExit()
+        If p.ExitCode <> 0 Then Throw New Exception("tag.sh " & args(0) & " failed")
+    End Sub
+End Module
+
+''' <summary>
+''' The program's main window, started once as the application framework starts it: the
+''' framework's OnCreateMainForm picks the main form, which is then shown.
+''' </summary>
+Public Module Host
+    Private pMain As Form
+
+    Public Function Main() As frmMDIMain
+        If pMain Is Nothing Then
+            If Not File.Exists(TagStandIn.Port) Then TagStandIn.Start()
+            G5_Host.My.MySettings.Default.CommPort = TagStandIn.Port
+            Dim app As New G5_Host.My.MyApplication
+            Ui.Invoke(app, "OnCreateMainForm")
+            pMain = CType(GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(app), Form)
+            pMain.Show()
+            Application.DoEvents()
+        End If
+        Return CType(pMain, frmMDIMain)
+    End Function
+
+    ''' <summary>Starts a fresh virgin tag and connects to it; returns the stand-in's state file.</summary>
+    Public Function ConnectNewTag() As String
+        Main()
+        Dim state As String = TagStandIn.Start()
+        Assert.False(cComms.Connect(False), "Connect failed: " & String.Join(" | ", Dialogs.Seen))
+        Return state
+    End Function
+End Module
