@@ -151,6 +151,13 @@ End Module
 Public Module Host
     Private pMain As Form
 
+    ''' <summary>The program's default form instances (frmSummary and the rest).</summary>
+    Friend ReadOnly Property Forms As G5_Host.My.MyProject.MyForms
+        Get
+            Return G5_Host.My.MyProject.Forms
+        End Get
+    End Property
+
     Public Function Main() As frmMDIMain
         If pMain Is Nothing Then
             If Not File.Exists(TagStandIn.Port) Then TagStandIn.Start()

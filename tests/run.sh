@@ -5,10 +5,12 @@
 set -uo pipefail
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 cd "$root"
-dotnet build -nologo -v q tests/G5Host.Tests.vbproj || exit 1
+dotnet build -nologo -v q -clp:ErrorsOnly tests/G5Host.Tests.vbproj || exit 1
 bash stubs/tag.sh build >/dev/null || exit 1
 runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 export HOME=$(mktemp -d)
+export TMPDIR=$HOME
+
 display=:$((50 + RANDOM % 200))
 Xvfb $display -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
 xvfb=$!

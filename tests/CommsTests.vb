@@ -1,0 +1,28 @@
+Public Class CommsTests
+    <Fact>
+    Public Sub ConnectReadsTheStandInsIdBlockLifeNoteAndShowsTheSummary()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   Assert.True(cComms.TagConnected)
+                   Assert.Equal(3.9F, cIDBlock.FirmwareVersionNo)
+                   Assert.Equal("P05059", cLifeNote.TagID)
+                   Assert.True(cDeploynote.VirginTag)
+                   Assert.True(Forms.frmSummary.Visible)
+                   Assert.Equal(0, Forms.frmSummary.Left)
+                   Dim lines As String() = Forms.frmSummary.lvwSummary.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(0).Text & "=" & i.SubItems(1).Text).ToArray()
+                   Assert.Contains("Tag ID=P05059", lines)
+                   Assert.Contains("Deployment=Virgin tag, no deployment", lines)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RamWriteReadsBackThroughGetSector()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   Dim ram() As Byte = Nothing
+                   Assert.False(cComms.WriteData("test", &H430, &H1234, mdGlobals.eWriteOptions.Write_Validate))
+                   Assert.False(cComms.GetSectorBlockBinary("", &H42E, 4, 1, ClsComms.eMemLocation.RamAddress, ram))
+                   Assert.Equal(New Byte() {0, 0, &H34, &H12}, ram)
+               End Sub)
+    End Sub
+End Class
