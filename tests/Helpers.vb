@@ -65,6 +65,7 @@ Public Module Dialogs
     Public ReadOnly Answers As New List(Of Func(Of Form, Boolean))
     Public ReadOnly Seen As New List(Of String)
     Private WithEvents pTimer As System.Windows.Forms.Timer
+    Private ReadOnly pAnswered As New HashSet(Of Form)
 
     Public Sub Watch()
         If pTimer IsNot Nothing Then Exit Sub
@@ -78,13 +79,14 @@ Public Module Dialogs
 
     Private Sub pTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles pTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If Not f.Modal OrElse Not f.Visible OrElse pAnswered.Contains(f) Then Continue For
+            pAnswered.Add(f)
             Dim taken As Func(Of Form, Boolean) = Answers.FirstOrDefault(Function(a) a(f))
             If taken IsNot Nothing Then
                 Answers.Remove(taken)
             Else
                 Seen.Add(f.Text & ": " & MessageOf(f))
-                If Not Click(f, "OK", "&OK", "Yes", "&Yes") Then f.Close()
+                If Not Click(f, "OK", "&OK", "Yes", "&Yes") Then f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
             End If
         Next
     End Sub
@@ -93,7 +95,8 @@ Public Module Dialogs
     Public Function Click(ByVal f As Control, ParamArray names() As String) As Boolean
         For Each c As Control In f.Controls
             If TypeOf c Is Button AndAlso names.Contains(c.Text) Then
-                CType(c, Button).PerformClick()
+                ' Posted, so that a box the click opens runs after this timer tick has ended.
+                c.BeginInvoke(New MethodInvoker(AddressOf CType(c, Button).PerformClick))
                 Return True
             End If
             If Click(c, names) Then Return True
@@ -178,4 +181,68 @@ Public Module Host
         Assert.False(cComms.Connect(False), "Connect failed: " & String.Join(" | ", Dialogs.Seen))
         Return state
     End Function
+End Module
+
+''' <summary>Answers for the program's file dialogs, input boxes and Yes/No boxes.</summary>
+Public Module Answers
+    ''' <summary>Types the path into the next file dialog and accepts it.</summary>
+    Public Sub ChooseFile(ByVal path As String)
+        Dialogs.Answer(Function(f)
+                           If f.GetType().Name <> "DialogForm" Then Return False
+                           f.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = path
+                           Return Dialogs.Click(f, "Save", "Open")
+                       End Function)
+    End Sub
+
+    ''' <summary>Types the text into the next input box and presses OK.</summary>
+    Public Sub Type(ByVal text As String)
+        Dialogs.Answer(Function(f)
+                           Dim box As TextBox = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                           If box Is Nothing Then Return False
+                           box.Text = text
+                           Return Dialogs.Click(f, "OK", "&OK")
+                       End Function)
+    End Sub
+
+    ''' <summary>Presses the button on the next message box whose text holds the words.</summary>
+    Public Sub Reply(ByVal words As String, ByVal button As String)
+        Dialogs.Answer(Function(f) Dialogs.MessageOf(f).Contains(words) AndAlso Dialogs.Click(f, button))
+    End Sub
+End Module
+
+''' <summary>A planned deployment written to the stand-in through the program's deploy form.</summary>
+Public Module Deployment
+    ''' <summary>
+    ''' Plans one block from tomorrow 00:00 for a day, pressure and temperature at 12 bits every
+    ''' 10 s (fastRate in 1/32768 s, 0 for none), and deploys it with frmdeploy's Deploy button.
+    ''' </summary>
+    Public Function DeployOneBlock(Optional ByVal fastRate As Integer = 0) As DateTime
+        Dim start As DateTime = DateTime.Today.AddDays(1)
+        Dim block As New mdGlobals.DataSet
+        ReDim block.Resolution(7)
+        block.StartDOC = (start - mdGlobals.G_DatumDate).Days
+        block.StopDOC = block.StartDOC + 1
+        block.Rate = 10
+        block.Frate = fastRate
+        block.Sensors = 6
+        block.Resolution(1) = 12
+        block.Resolution(2) = 12
+        block.packets = 86400 \ 10 \ 4
+        block.Size = block.packets * 12
+        mdGlobals.DataBlocks = {block}
+        mdGlobals.RegimeStart = start
+        mdGlobals.HostFLogPtr = block.Size + cIDBlock.TimeSeriesOffset
+        cComms.NoTag_Setup = False
+        Dim deploy As New frmdeploy
+        deploy.Show()
+        deploy.btnDeploy.PerformClick()
+        Return start
+    End Function
+
+    ''' <summary>Sets the stand-in's clock through RAM, as the engineering Set Ram tool does.</summary>
+    Public Sub SetTagClock(ByVal time As DateTime)
+        Assert.False(cComms.WriteData("", &H207, 60 - time.Second, mdGlobals.eWriteOptions.Write_Only))
+        Assert.False(cComms.WriteData("", &H20A, 1440 - (time.Hour * 60 + time.Minute), mdGlobals.eWriteOptions.Write_Validate))
+        Assert.False(cComms.WriteData("", &H20C, (time.Date - mdGlobals.G_DatumDate).Days, mdGlobals.eWriteOptions.Write_Validate))
+    End Sub
 End Module
