@@ -9,4 +9,4 @@ dotnet build -nologo -v q src/G5Host.vbproj
 bash stubs/tag.sh build >/dev/null
 bash stubs/tag.sh start "${1:-$root/stubs/build/tag-state.bin}"
 trap 'bash stubs/tag.sh stop' EXIT
-MONO_IOMAP=all LD_PRELOAD=$(bash stubs/tag.sh shim) mono src/bin/Debug/net48/G5Host.exe
+MONO_IOMAP=all LD_PRELOAD=$(bash stubs/tag.sh shim) LD_LIBRARY_PATH=$root/stubs/build mono src/bin/Debug/net48/G5Host.exe

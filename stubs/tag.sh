@@ -2,7 +2,8 @@
 # tag.sh - stands in for plugging a G5 tag into a USB serial port: builds and runs the tag
 # stand-in (TagStandIn.exe) behind a socat pseudo-terminal pair whose host end is linked as
 # the port (default /dev/ttyUSB0).
-#   stubs/tag.sh build                        build TagStandIn.exe and build/ptyshim.so
+#   stubs/tag.sh build                        build TagStandIn.exe, build/ptyshim.so and
+#                                             build/libuxtheme.so (see uxtheme.c)
 #   stubs/tag.sh start <state-file> [port]    start socat + stand-in in the background
 #   stubs/tag.sh stop [port]                  stop both (state is already saved)
 #   stubs/tag.sh shim                         print the path of ptyshim.so
@@ -21,7 +22,8 @@ build)
     mkdir -p "$build"
     dotnet build -c Release -nologo -v q "$here/TagStandIn/TagStandIn.vbproj"
     gcc -shared -fPIC -O2 -o "$build/ptyshim.so" "$here/ptyshim.c" -ldl
-    echo "built $exe and $build/ptyshim.so" ;;
+    gcc -shared -fPIC -O2 -o "$build/libuxtheme.so" "$here/uxtheme.c"
+    echo "built $exe, $build/ptyshim.so and $build/libuxtheme.so" ;;
 start)
     [ $# -ge 2 ] || { echo "usage: $0 start <state-file> [port]" >&2; exit 2; }
     state=$(realpath -m "$2")

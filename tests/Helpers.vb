@@ -11,11 +11,13 @@ Imports System.Threading
 Public Module Ui
     Private ReadOnly pQueue As New BlockingCollection(Of Action)
     Private pThread As Thread
+    Private ReadOnly pErrors As New List(Of Exception)
 
     ''' <summary>Runs work on the UI thread and waits for it; a failure is rethrown here.</summary>
     Public Sub Run(ByVal work As Action)
         If pThread Is Nothing Then
             pThread = New Thread(Sub()
+                                     AddHandler Application.ThreadException, Sub(s, e) pErrors.Add(e.Exception)
                                      For Each item As Action In pQueue.GetConsumingEnumerable()
                                          item()
                                      Next
@@ -29,7 +31,9 @@ Public Module Ui
             pQueue.Add(Sub()
                            Try
                                Dialogs.Watch()
+                               pErrors.Clear()
                                work()
+                               If pErrors.Count > 0 Then failure = pErrors(0)
                            Catch ex As Exception
                                failure = ex
                            End Try

@@ -15,7 +15,7 @@ display=:$((50 + RANDOM % 200))
 Xvfb $display -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
 xvfb=$!
 for _ in $(seq 100); do xdpyinfo -display $display >/dev/null 2>&1 && break; sleep 0.1; done
-DISPLAY=$display MONO_IOMAP=all LD_PRELOAD=$(bash stubs/tag.sh shim) \
+DISPLAY=$display MONO_IOMAP=all LD_PRELOAD=$(bash stubs/tag.sh shim) LD_LIBRARY_PATH=$root/stubs/build \
     mono "$runner" tests/bin/Debug/net48/G5Host.Tests.dll -parallel none -noshadow -xml "$HOME/results.xml" "$@"
 rc=$?
 bash stubs/tag.sh stop
