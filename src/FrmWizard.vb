@@ -328,7 +328,9 @@ Public Class frmWizard
                 DataBlocks(i).RptCount = DPL_Array(pos + 22 + x, 1)
                 pos = pos + 31
                 i += 1
-            Loop Until i > pos / blocks
+                ' The last line read, at index blocks - 1, is the "G Corrected" line after the
+                ' final block.
+            Loop Until pos >= blocks - 1
 
             If My.Settings.Accel_Correction_Enable AndAlso (cIDBlock.TagType = eTagType.G7 Or cIDBlock.TagType = eTagType.G7_pDST) Then 'global setting to use Gcorrected data -tied to G7 tags only
                 ' The last line read is the "G Corrected" line WriteDPL writes after the blocks.

@@ -217,11 +217,11 @@ End Module
 ''' <summary>A planned deployment written to the stand-in through the program's deploy form.</summary>
 Public Module Deployment
     ''' <summary>
-    ''' Plans one block from tomorrow 00:00 for a day, pressure and temperature at 12 bits every
+    ''' Plans one block from 00:00 the day after tomorrow for a day, pressure and temperature at 12 bits every
     ''' 10 s (fastRate in 1/32768 s, 0 for none), and deploys it with frmdeploy's Deploy button.
     ''' </summary>
     Public Function DeployOneBlock(Optional ByVal fastRate As Integer = 0) As DateTime
-        Dim start As DateTime = DateTime.Today.AddDays(1)
+        Dim start As DateTime = DateTime.Today.AddDays(2)
         Dim block As New mdGlobals.DataSet
         ReDim block.Resolution(7)
         block.StartDOC = (start - mdGlobals.G_DatumDate).Days

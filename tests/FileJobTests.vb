@@ -1,0 +1,87 @@
+Public Class FileJobTests
+    <Fact>
+    Public Sub RestrictedAccessStoresTheNewTagNumber()
+        Ui.Run(Sub()
+                   Dim main As frmMDIMain = Host.Main()
+                   Answers.Type("a12345")
+                   Ui.Invoke(main, "RestrictedAccessToolStripMenuItem_Click", main, EventArgs.Empty)
+                   G5_Host.My.MySettings.Default.Reload()
+                   Assert.Contains("A12345", G5_Host.My.MySettings.Default.Restricted_access_tags)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoadingAPastRegimeShiftsEveryBlockToTheChosenStart()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   mdGlobals.G_TagSignature = cLifeNote.TagSignature()
+                   Dim today As Integer = (DateTime.Today - mdGlobals.G_DatumDate).Days
+                   Dim blocks(1) As mdGlobals.DataSet
+                   For i As Integer = 0 To 1
+                       ReDim blocks(i).Resolution(7)
+                       blocks(i).StartDOC = today - 10 + 3 * i
+                       blocks(i).StopDOC = blocks(i).StartDOC + 2
+                       blocks(i).Rate = 60
+                       blocks(i).Sensors = 6
+                   Next
+                   mdGlobals.DataBlocks = blocks
+                   ReleaseDateAndTime = DateTime.Today.AddDays(30)
+                   Dim dpl As String = Path.Combine(Path.GetTempPath(), "regime.dpl")
+                   Dim wizard As New frmWizard(mdGlobals.eFormWiz.eWizStart)
+                   Ui.Invoke(wizard, "WriteDPL", dpl)
+                   mdGlobals.DataBlocks = Nothing
+
+                   Dim newStart As DateTime = DateTime.Today.AddDays(5)
+                   Answers.ChooseFile(dpl)
+                   Dialogs.Answer(Function(f)
+                                      If Not TypeOf f Is frmDialog Then Return False
+                                      CType(f, frmDialog).dtpNewStart.Value = newStart
+                                      Return Dialogs.Click(f, "OK")
+                                  End Function)
+                   Ui.Invoke(wizard, "btnChooseFile_Click", wizard, EventArgs.Empty)
+                   Assert.Equal({today + 5, today + 8}, mdGlobals.DataBlocks.Select(Function(b) CInt(b.StartDOC)))
+                   Assert.Equal({today + 7, today + 10}, mdGlobals.DataBlocks.Select(Function(b) CInt(b.StopDOC)))
+               End Sub)
+    End Sub
+End Class
+
+Public Class DiveFilterTests
+    ''' <summary>Adds a dive of the given packets to the index and data areas of a tag image.</summary>
+    Private Shared Sub AddDive(ByVal image() As Byte, ByVal n As Integer, ByVal dataAt As Integer, ByVal packets As Integer, ByVal start As DateTime)
+        Dim header As Integer = cIDBlock.Size + cIDBlock.RamSize + cLifeNote.LIFENOTE_SIZE
+        Dim entry As Integer = header + cIDBlock.TotalTagBytes - 16 * (n + 1)
+        Dim size As Integer = packets * 12
+        Dim day As Integer = (start.Date - mdGlobals.G_DatumDate).Days
+        Dim minutesLeft As Integer = 1440 - (start.Hour * 60 + start.Minute)
+        Dim fields() As Byte = {0, 0, 0, 0, &HFF, day Mod 256, day \ 256, minutesLeft Mod 256, minutesLeft \ 256, 60, 0, size Mod 256, size \ 256, 0, 0, 0}
+        fields.CopyTo(image, entry)
+        For i As Integer = 0 To size - 1
+            image(header + dataAt + i) = &H48
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ConvertingWritesOnlyTheDivesAtOrAboveTheChosenLength()
+        Ui.Run(Sub()
+                   Dim state As String = Host.ConnectNewTag()
+                   Dim start As DateTime = Deployment.DeployOneBlock(3277)
+                   Dim image() As Byte = File.ReadAllBytes(state) ' the stand-in saves its memory after every write
+                   AddDive(image, 0, cDeploynote.FastLogPointer, 5, start.AddHours(1))
+                   AddDive(image, 1, cDeploynote.FastLogPointer + 60, 20, start.AddHours(2))
+                   Dim bin As String = Path.Combine(Path.GetTempPath(), "dives.bin")
+                   File.WriteAllBytes(bin, image)
+
+                   Answers.ChooseFile(bin)
+                   Dialogs.Answer(Function(f)
+                                      If Not TypeOf f Is frmDiveFilter Then Return False
+                                      CType(f, frmDiveFilter).nudMinSamples.Value = 50
+                                      Return Dialogs.Click(f, "OK")
+                                  End Function)
+                   Ui.Invoke(Host.Main(), "mnuConvertToCSV_Click", Host.Main(), EventArgs.Empty)
+                   Assert.True(File.Exists(Path.ChangeExtension(bin, ".csv")), String.Join(" | ", Dialogs.Seen))
+                   Dim csv As String = File.ReadAllText(Path.ChangeExtension(bin, ".csv"))
+                   Assert.Contains("Data points available = 80", csv)
+                   Assert.DoesNotContain("Data points available = 20", csv)
+               End Sub)
+    End Sub
+End Class
