@@ -1,6 +1,6 @@
 ' Program.vb - stands in for the G5 data-logging tag's side of the serial link: it reads the
 ' host's command headers from one end of a pseudo-terminal pair, answers them as the tag would
-' (spec section 1 of /work/shared/tag-spec.md) and keeps the tag's memory in a state file.
+' (spec section 1 of shared/tag-spec.md) and keeps the tag's memory in a state file.
 ' Usage: mono TagStandIn.exe <device-path> <state-file>
 ' A plain stand-in for testing the host, not the tag's firmware.
 

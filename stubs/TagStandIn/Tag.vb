@@ -1,7 +1,7 @@
 ' Tag.vb - stands in for the memory of the G5 data-logging tag: its internal 64 KB address
 ' space (RAM 0x200.., ID block 0x1000, life note, calibration tables), its external data flash,
 ' the real-time clock kept in RAM, the ADC buffer and the time-series logging of a deployed tag.
-' A plain stand-in, not the tag's firmware. Layouts follow /work/shared/tag-spec.md, which was
+' A plain stand-in, not the tag's firmware. Layouts follow shared/tag-spec.md, which was
 ' derived from the host code in src/ (section numbers below refer to it).
 
 Public Class Tag
