@@ -9,7 +9,6 @@ Public Class frmSummary
         ' This call is required by the designer.
         InitializeComponent()
         MdiParent = frmMDIMain
-        Tag = "SUMMARY"
         Me.Left = 0
         Me.Top = 0
     End Sub

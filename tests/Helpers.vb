@@ -66,7 +66,7 @@ End Module
 ''' text is kept in Seen.
 ''' </summary>
 Public Module Dialogs
-    Public ReadOnly Answers As New List(Of Func(Of Form, Boolean))
+    Private ReadOnly pAnswers As New List(Of Func(Of Form, Boolean))
     Public ReadOnly Seen As New List(Of String)
     Private WithEvents pTimer As System.Windows.Forms.Timer
     Private ReadOnly pAnswered As New HashSet(Of Form)
@@ -78,16 +78,16 @@ Public Module Dialogs
     End Sub
 
     Public Sub Answer(ByVal answer As Func(Of Form, Boolean))
-        Answers.Add(answer)
+        pAnswers.Add(answer)
     End Sub
 
     Private Sub pTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles pTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Not f.Visible OrElse pAnswered.Contains(f) Then Continue For
             pAnswered.Add(f)
-            Dim taken As Func(Of Form, Boolean) = Answers.FirstOrDefault(Function(a) a(f))
+            Dim taken As Func(Of Form, Boolean) = pAnswers.FirstOrDefault(Function(a) a(f))
             If taken IsNot Nothing Then
-                Answers.Remove(taken)
+                pAnswers.Remove(taken)
             Else
                 Seen.Add(f.Text & ": " & MessageOf(f))
                 If Not Click(f, "OK", "&OK", "Yes", "&Yes") Then f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
@@ -217,8 +217,9 @@ End Module
 ''' <summary>A planned deployment written to the stand-in through the program's deploy form.</summary>
 Public Module Deployment
     ''' <summary>
-    ''' Plans one block from 00:00 the day after tomorrow for a day, pressure and temperature at 12 bits every
-    ''' 10 s (fastRate in 1/32768 s, 0 for none), and deploys it with frmdeploy's Deploy button.
+    ''' Plans one block of a day from 00:00 the day after tomorrow, pressure and temperature at 12
+    ''' bits every 10 s (fastRate in 1/32768 s, 0 for none), and deploys it with frmdeploy's Deploy
+    ''' button.
     ''' </summary>
     Public Function DeployOneBlock(Optional ByVal fastRate As Integer = 0) As DateTime
         Dim start As DateTime = DateTime.Today.AddDays(2)

@@ -92,7 +92,6 @@ Module Program
                 If XorOf(d, 0, length) <> 0 Then Drain("WRITEFLASH bad data checksum " & what) : Return
                 Log("WRITEFLASH " & what)
                 mem.Write(inside, where, d, length - 1)
-                mem.Save()
                 Reply(d, WRITEFLASH)
             Case RAMWRITE
                 If Not mem.InRange(True, addr, If(field > 255, 2, 1)) Then Drain($"RAMWRITE out of range 0x{addr:X}") : Return
