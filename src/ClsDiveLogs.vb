@@ -110,7 +110,7 @@ Public Class clsDiveLogs
                 g += L1
             Next
             'g is the total size of the fast log data
-            j = cDeploynote.FastLogPointer / BlockSize
+            j = Math.Floor(cDeploynote.FastLogPointer / BlockSize)
             ' FastLogPointer 16384, BlockSize 8192 and g 10000 mark blocks 2 and 3.
             L1 = Math.Floor((g + cDeploynote.FastLogPointer) / BlockSize)
             For j = j To L1

@@ -365,7 +365,7 @@ Public Class frmWizard
             Next
             frmBlockSetup.CurrentSet = 0
         End Using
-        Me.Visible = False
+        Me.Close()
         frmMissionParameters.Show()
 
     End Sub

@@ -509,8 +509,8 @@ Public Class clsRam
 
     ''' <summary>
     ''' Reads the current byte from pRamData, not from the tag, so the result is only as current as
-    ''' the last GetRam. pRamData is not updated after the write, so a second call on the same byte
-    ''' starts from the old value.
+    ''' the last GetRam. After a good write the written byte is kept in pRamData, so a second call
+    ''' on the same byte starts from it.
     ''' </summary>
     Public Function SetClearRamBit(ByVal Bit_Number As Integer, ByVal Address As Long, ByVal Bitstate As BitStatus, ByVal Validate As Boolean) As Boolean
         ' <summary>
@@ -547,6 +547,7 @@ Public Class clsRam
         If Validate = True Then
             ' Write the changed RAM Address value to the Tag, with read-back validation
             If Not (cComms.WriteData("", Address, tempByte(0), eWriteOptions.Write_Validate)) Then
+                pRamData(Address - 512) = tempByte(0)
                 Return False
             Else
                 Return True
@@ -556,6 +557,7 @@ Public Class clsRam
             If cComms.WriteData("", Address, tempByte(0), eWriteOptions.Write_Only) Then
                 Return True
             Else
+                pRamData(Address - 512) = tempByte(0)
                 Return False
             End If
         End If

@@ -127,8 +127,6 @@ Public Class frmClockSet
     Private Sub btnSetClock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetClock.Click
         Dim oForm As frmMbox
 
-        ' Cancel is disabled so the form is not closed while the clock is being set.
-        btnCancel.Enabled = False
         ' The countdown is reset so the form does not close during the wait below, which lasts at
         ' most about 5 seconds.
         InfoDelay = 10
@@ -138,6 +136,8 @@ Public Class frmClockSet
             oForm.ShowDialog()
         End If
         If oForm.Mbox_Reply = "NO" Then Exit Sub
+        ' Cancel is disabled so the form is not closed while the clock is being set.
+        btnCancel.Enabled = False
 
         ' Set Tag time
         ' Avoid tag time seconds round over as the tag is set in HH:MM type format

@@ -745,6 +745,7 @@
         Me.IsMdiContainer = True
         Me.MainMenuStrip = Me.MenuStrip
         Me.Name = "frmMDIMain"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "DST Host"
         Me.MenuStrip.ResumeLayout(False)
         Me.MenuStrip.PerformLayout()

@@ -350,7 +350,7 @@ Public Class frmMDIMain
         ' strings; like the Air Test and Extended Temperature items, they fall to Normal.
         Select Case sender.ToString
             Case "Calibration Download"
-                LoggingMode = CType(CType(sender, ToolStripMenuItem).Tag.ToString, eLoggingMode)
+                LoggingMode = eLoggingMode.Calibration
             Case "Verification Download"
                 ToolStripMenuItem = CType(sender, ToolStripMenuItem)
                 LoggingMode = eLoggingMode.Verification
@@ -422,7 +422,7 @@ Public Class frmMDIMain
         mdUtils.HourGlass()
         ' DownloadData returns False on success, so everything below runs only after a good
         ' download. SetClearRamBit also returns True when it fails.
-        If Not mdDownload.DownloadData(eLoggingMode.Normal, FileP) Then
+        If Not mdDownload.DownloadData(LoggingMode, FileP) Then
             'download success!
             'Clear data_download_required bit
             If cRam.SetClearRamBit(6, cIDBlock.Mode2FlagsAddr, clsRam.BitStatus.ClearBit, True) Then
@@ -604,7 +604,7 @@ Public Class frmMDIMain
 
             FrmWorkingForm.Show()
             'don't down load binart file just convert to CSV
-            If OutputData(x.FileName, eLoggingMode.Verification, cDeploynote.DeploymentBlockData, cDiveLogs.DiveData) Then
+            If OutputData(x.FileName, IIf((cRam.GetTagMode And 1) <> 0, eLoggingMode.Verification, eLoggingMode.Normal), cDeploynote.DeploymentBlockData, cDiveLogs.DiveData) Then
                 MessageBoxText = "File conversion failed"
                 MessageBoxIcon = Windows.Forms.MessageBoxIcon.Exclamation
             End If
@@ -825,7 +825,7 @@ Public Class frmMDIMain
         Dim val As Integer
 
         tmp = InputBox("Enter Ram Address (decimal)", "Ram Address", 0)
-        If tmp = 1 Then Exit Sub
+        If tmp = "" OrElse tmp = 1 Then Exit Sub
         addr = tmp
         tmp = InputBox("Enter Ram Value (decimal)", "Ram Value", 0)
         val = tmp

@@ -134,6 +134,7 @@ Public Class frmUpdateLifenote
         My.Settings.TagIDPath = fname
         My.Settings.Save()
         lblpath.Text = fname
+        Tag_Number_Allocation_LOCATION = fname
     End Sub
 
 
@@ -158,7 +159,7 @@ Public Class frmUpdateLifenote
     End Function
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        DSTNO = ComboBox1.Items(ComboBox1.SelectedIndex)
+        DSTNO = ComboBox1.SelectedItem
     End Sub
 
 

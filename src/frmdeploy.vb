@@ -140,9 +140,6 @@ Public Class frmdeploy
                 MsgBox("Failed to read tags clock")
                 Exit Sub
             End If
-        Else
-            ' With no tag set up, the clock check is skipped and Deploy stays disabled.
-            btnDeploy.Enabled = False
         End If
     End Sub
 

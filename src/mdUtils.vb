@@ -83,7 +83,7 @@ Module mdUtils
         IfFormExistsClose(CallingFormTag, "BLOCKSETUP")
         IfFormExistsClose(CallingFormTag, "MISSION_PARAMETERS")
         IfFormExistsClose(CallingFormTag, "MISSIONBLOCKS")
-        IfFormExistsClose(CallingFormTag, "DEPLOYWIZARD")
+        IfFormExistsClose(CallingFormTag, "WIZARD")
         IfFormExistsClose(CallingFormTag, "EXPANDED LIST")
         ' Passing True re-enables the menus that Form_Disable(False) turned off.
         Form_Disable(True)

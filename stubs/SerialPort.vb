@@ -54,7 +54,14 @@ Public Class SerialPort
 
     Private Sub pPollTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles pPollTimer.Tick
         If pInHandler OrElse Not IsOpen Then Exit Sub
-        If BytesToRead < ReceivedBytesThreshold Then Exit Sub
+        Try
+            If BytesToRead < ReceivedBytesThreshold Then Exit Sub
+        Catch ex As IO.IOException
+            ' The port has gone (the tag's USB interface was unplugged): the framework raises no
+            ' error on the UI thread, so the poll stops until the port is opened again.
+            pPollTimer.Stop()
+            Exit Sub
+        End Try
         pInHandler = True
         Try
             ' The event arguments' constructor is not public.

@@ -9,8 +9,19 @@ Namespace My
 
         Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
 
+        Private Shared addedHandler As Boolean
+
+        ' The application framework saves the settings at shutdown only through this handler.
+        Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
+            If My.Application.SaveMySettingsOnExit Then My.Settings.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
+                If Not addedHandler Then
+                    AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                    addedHandler = True
+                End If
                 Return defaultInstance
             End Get
         End Property
@@ -126,7 +137,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(),
-         Global.System.Configuration.DefaultSettingValueAttribute("")>
+         Global.System.Configuration.DefaultSettingValueAttribute("Tag_Number_Allocation.csv")>
         Public Property TagIDPath() As String
             Get
                 Return CType(Me("TagIDPath"), String)
