@@ -118,7 +118,8 @@ Public Class frmWizard
     End Sub
 
     Private Sub frmWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Width = 700
+        ' 700 is the width for the designer's font (6 x 13), scaled as the controls were.
+        Width = 700 * CurrentAutoScaleDimensions.Width / 6
         Left = (frmMDIMain.Width - Me.Width) / 2
         Top = 284
         ProgressStepPanel.Width = Me.Width

@@ -383,6 +383,8 @@ Public Class frmdeploy
                     Case MsgBoxResult.No
                         Normal()
                         Form_Disable(True)
+                        ' Mono does not close a disabled form.
+                        Me.Enabled = True
                         Me.Close()
                         Exit Sub
                 End Select

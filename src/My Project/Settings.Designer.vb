@@ -16,6 +16,15 @@ Namespace My
             If My.Application.SaveMySettingsOnExit Then My.Settings.Save()
         End Sub
 
+        ' Mono saves a setting that still holds its default as an empty value, which replaces a
+        ' text default at the next start; setting each one to its own value keeps it.
+        Public Overrides Sub Save()
+            For Each setting As Global.System.Configuration.SettingsProperty In Properties
+                Me(setting.Name) = Me(setting.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 If Not addedHandler Then
