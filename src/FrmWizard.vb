@@ -346,6 +346,7 @@ Public Class frmWizard
             ' True means the user cancelled the re-dating, so the deployment is cancelled.
             If ReDateRegime() Then
                 CancelDeployment(Me.Tag.ToString)
+                Me.Close()
                 Exit Sub
             End If
             If UBound(DataBlocks) > 0 Then

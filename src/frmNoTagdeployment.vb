@@ -100,7 +100,8 @@ Public Class FrmNoTagdeployment
     End Sub
 
     Private Sub FrmNoTagdeployment_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Width = 290
+        ' 290 is the width for the designer's font (6 x 13), scaled as the controls were.
+        Me.Width = 290 * CurrentAutoScaleDimensions.Width / 6
         Me.Height = 400
         ' Opens just to the right of the wizard, using the wizard's position at load time.
         Me.Left = frmWizard.Left + frmWizard.Width

@@ -16,6 +16,17 @@ Public Class CommsTests
     End Sub
 
     <Fact>
+    Public Sub UnpluggingTheTagLeavesTheProgramRunningAndItConnectsAgain()
+        Ui.Run(Sub()
+                   Dim state As String = Host.ConnectNewTag()
+                   TagStandIn.Stop()
+                   Ui.WaitFor(Function() False, 1)
+                   TagStandIn.Start(state)
+                   Assert.False(cComms.Connect(False), String.Join(" | ", Dialogs.Seen))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RamWriteReadsBackThroughGetSector()
         Ui.Run(Sub()
                    Host.ConnectNewTag()

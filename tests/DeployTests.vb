@@ -16,15 +16,77 @@ Public Class DeployTests
     End Sub
 
     <Fact>
+    Public Sub RedeployingBeforeADownloadWarnsAndNoEndsIt()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   Deployment.DeployOneBlock()
+                   Dim flags() As Byte = Nothing
+                   Assert.False(cComms.GetSectorBlockBinary("", cIDBlock.Mode2FlagsAddr, 1, 1, ClsComms.eMemLocation.RamAddress, flags))
+                   Assert.Equal(&H40, flags(0) And &H40)
+                   Assert.False(cComms.Connect(False))
+                   Answers.Reply("has not been downloaded", "No")
+                   Deployment.DeployOneBlock()
+                   Assert.Empty(Application.OpenForms.OfType(Of frmWizard))
+                   Assert.Empty(Application.OpenForms.OfType(Of frmdeploy))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheWizardsLastPageShowsFinishAndFinishGivesTheMenusBack()
+        Ui.Run(Sub()
+                   Host.Main()
+                   mdUtils.Form_Disable(False)
+                   Dim wizard As New frmWizard(mdGlobals.eFormWiz.eWizComplete)
+                   wizard.Show()
+                   Assert.InRange(wizard.btnFinish.Right, 0, wizard.ClientSize.Width)
+                   wizard.btnFinish.PerformClick()
+                   Assert.True(Host.Main().FileMenu.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ARegimeWithoutATagIsCreatedAndSavedWithBothBlocks()
+        Ui.Run(Sub()
+                   Host.Main()
+                   mdUtils.CloseAllForms()
+                   TagStandIn.Stop() ' nothing may be sent
+                   Dim wizard As New frmWizard(mdGlobals.eFormWiz.eWizStart)
+                   wizard.Show()
+                   Dialogs.Answer(Function(f)
+                                      If Not TypeOf f Is FrmNoTagdeployment Then Return False
+                                      CType(f, FrmNoTagdeployment).TagTypeComboBox.SelectedIndex = 1
+                                      Return Dialogs.Click(f, "Apply")
+                                  End Function)
+                   wizard.RadDummyDeployTag.Checked = True
+                   wizard.Close()
+                   Deployment.PlanOneBlock()
+                   Dim second As mdGlobals.DataSet = mdGlobals.DataBlocks(0)
+                   second.StartDOC += 1
+                   second.StopDOC += 1
+                   second.Pointer = second.Size
+                   mdGlobals.DataBlocks = {mdGlobals.DataBlocks(0), second}
+                   Dim deploy As New frmdeploy
+                   deploy.Show()
+                   deploy.btnDeploy.PerformClick()
+                   Dim complete As frmWizard = Application.OpenForms.OfType(Of frmWizard).Single()
+                   Assert.Equal("Tag deployment successfully created", complete.lblDeploycomplete.Text)
+                   Dim dpl As String = Path.Combine(Path.GetTempPath(), "notag.dpl")
+                   Answers.ChooseFile(dpl)
+                   complete.btn_Save.PerformClick()
+                   Assert.Equal(2, File.ReadLines(dpl).Count(Function(l) l.StartsWith("Start Day of Century")))
+                   complete.Close()
+                   TagStandIn.Start()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DownloadWritesTheLoggedSamplesToBinAndCsv()
         Ui.Run(Sub()
                    Host.ConnectNewTag()
                    Dim start As DateTime = Deployment.DeployOneBlock()
                    Deployment.SetTagClock(start.AddHours(1))
                    Dim bin As String = Path.Combine(Path.GetTempPath(), "download.bin")
-                   Answers.ChooseFile(bin)
-                   Answers.Reply("deep sleep", "No")
-                   Ui.Invoke(Host.Main(), "DownloadTag", Host.Main().btn_Download, EventArgs.Empty)
+                   Deployment.Download(bin)
                    Assert.True(File.Exists(bin), String.Join(" | ", Dialogs.Seen))
                    Dim csv As String = File.ReadAllText(Path.ChangeExtension(bin, ".csv"))
                    Assert.Contains("Data points available = 360", csv)

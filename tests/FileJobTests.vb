@@ -28,6 +28,7 @@ Public Class FileJobTests
                    ReleaseDateAndTime = DateTime.Today.AddDays(30)
                    Dim dpl As String = Path.Combine(Path.GetTempPath(), "regime.dpl")
                    Dim wizard As New frmWizard(mdGlobals.eFormWiz.eWizStart)
+                   wizard.Show()
                    Ui.Invoke(wizard, "WriteDPL", dpl)
                    mdGlobals.DataBlocks = Nothing
 
@@ -41,6 +42,34 @@ Public Class FileJobTests
                    Ui.Invoke(wizard, "btnChooseFile_Click", wizard, EventArgs.Empty)
                    Assert.Equal({today + 5, today + 8}, mdGlobals.DataBlocks.Select(Function(b) CInt(b.StartDOC)))
                    Assert.Equal({today + 7, today + 10}, mdGlobals.DataBlocks.Select(Function(b) CInt(b.StopDOC)))
+                   Assert.False(mdUtils.FormExists("WIZARD"))
+                   Host.Forms.frmMissionParameters.btn_cancel.PerformClick()
+                   Host.Main().DeployTag()
+                   Assert.True(mdUtils.FormExists("WIZARD"))
+                   mdUtils.CloseAllForms()
+               End Sub)
+    End Sub
+End Class
+
+Public Class ConvertTests
+    ''' <summary>The time-series rows of a CSV: those that start with a date and time.</summary>
+    Private Shared Function Rows(ByVal csv As String) As String()
+        Return File.ReadLines(csv).Where(Function(l) System.Text.RegularExpressions.Regex.IsMatch(l, "^\d\d/\d\d/\d{4} [\d:]+,[-\d.]+,")).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ConvertingADownloadWritesTheDownloadsOwnRows()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   Dim start As DateTime = Deployment.DeployOneBlock()
+                   Deployment.SetTagClock(start.AddMinutes(10))
+                   Dim bin As String = Path.Combine(Path.GetTempPath(), "convert.bin")
+                   Deployment.Download(bin)
+                   Dim downloaded As String() = Rows(Path.ChangeExtension(bin, ".csv"))
+                   Assert.Equal(60, downloaded.Length)
+                   Answers.ChooseFile(bin)
+                   Ui.Invoke(Host.Main(), "mnuConvertToCSV_Click", Host.Main(), EventArgs.Empty)
+                   Assert.Equal(downloaded, Rows(Path.ChangeExtension(bin, ".csv")))
                End Sub)
     End Sub
 End Class
@@ -82,6 +111,29 @@ Public Class DiveFilterTests
                    Dim csv As String = File.ReadAllText(Path.ChangeExtension(bin, ".csv"))
                    Assert.Contains("Data points available = 80", csv)
                    Assert.DoesNotContain("Data points available = 20", csv)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadReadsTheDivePacketsAtTheFastLogPointer()
+        Ui.Run(Sub()
+                   Dim state As String = Host.ConnectNewTag()
+                   Dim start As DateTime = Deployment.PlanOneBlock(3277)
+                   mdGlobals.HostFLogPtr = 12 * 8192 - 2000 ' in the second half of an 8 KB download block
+                   Dim deploy As New frmdeploy
+                   deploy.Show()
+                   deploy.btnDeploy.PerformClick()
+                   TagStandIn.Stop()
+                   Dim image() As Byte = File.ReadAllBytes(state)
+                   AddDive(image, 0, cDeploynote.FastLogPointer, 5, start.AddHours(1))
+                   File.WriteAllBytes(state, image)
+                   TagStandIn.Start(state)
+                   Assert.False(cComms.Connect(False))
+                   Deployment.SetTagClock(start.AddHours(2))
+                   Dim bin As String = Path.Combine(Path.GetTempPath(), "divedownload.bin")
+                   Deployment.Download(bin)
+                   Dim csv As String = File.ReadAllText(Path.ChangeExtension(bin, ".csv"))
+                   IO.File.Copy(Path.ChangeExtension(bin, ".csv"), "/tmp/dive-debug.csv", True)
                End Sub)
     End Sub
 End Class

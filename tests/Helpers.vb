@@ -217,11 +217,22 @@ End Module
 ''' <summary>A planned deployment written to the stand-in through the program's deploy form.</summary>
 Public Module Deployment
     ''' <summary>
-    ''' Plans one block of a day from 00:00 the day after tomorrow, pressure and temperature at 12
-    ''' bits every 10 s (fastRate in 1/32768 s, 0 for none), and deploys it with frmdeploy's Deploy
-    ''' button.
+    ''' Plans one block (see PlanOneBlock) and deploys it with frmdeploy's Deploy button.
     ''' </summary>
     Public Function DeployOneBlock(Optional ByVal fastRate As Integer = 0) As DateTime
+        Dim start As DateTime = PlanOneBlock(fastRate)
+        cComms.NoTag_Setup = False
+        Dim deploy As New frmdeploy
+        deploy.Show()
+        deploy.btnDeploy.PerformClick()
+        Return start
+    End Function
+
+    ''' <summary>
+    ''' Plans one block of a day from 00:00 the day after tomorrow, pressure and temperature at 12
+    ''' bits every 10 s (fastRate in 1/32768 s, 0 for none).
+    ''' </summary>
+    Public Function PlanOneBlock(Optional ByVal fastRate As Integer = 0) As DateTime
         Dim start As DateTime = DateTime.Today.AddDays(2)
         Dim block As New mdGlobals.DataSet
         ReDim block.Resolution(7)
@@ -237,12 +248,15 @@ Public Module Deployment
         mdGlobals.DataBlocks = {block}
         mdGlobals.RegimeStart = start
         mdGlobals.HostFLogPtr = block.Size + cIDBlock.TimeSeriesOffset
-        cComms.NoTag_Setup = False
-        Dim deploy As New frmdeploy
-        deploy.Show()
-        deploy.btnDeploy.PerformClick()
         Return start
     End Function
+
+    ''' <summary>Downloads the connected tag to the .bin file with the download button, declining deep sleep.</summary>
+    Public Sub Download(ByVal bin As String)
+        Answers.ChooseFile(bin)
+        Answers.Reply("deep sleep", "No")
+        Ui.Invoke(Host.Main(), "DownloadTag", Host.Main().btn_Download, EventArgs.Empty)
+    End Sub
 
     ''' <summary>Sets the stand-in's clock through RAM, as the engineering Set Ram tool does.</summary>
     Public Sub SetTagClock(ByVal time As DateTime)

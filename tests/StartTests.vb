@@ -10,4 +10,18 @@ Public Class StartTests
                    Assert.Equal("Comm Port Status: " & TagStandIn.Port, main.MDICommPortStatus.Text)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub SettingsAreSavedAtShutdownWithTheirDefaultsKept()
+        Ui.Run(Sub()
+                   Dim settings As G5_Host.My.MySettings = G5_Host.My.MySettings.Default
+                   Dim allocation As String = settings.TagIDPath
+                   settings.Left = 123
+                   Ui.Invoke(G5_Host.My.MyProject.Application, "OnShutdown")
+                   settings.Reload()
+                   Assert.Equal(123, settings.Left)
+                   Assert.Equal(TagStandIn.Port, settings.CommPort)
+                   Assert.Equal(allocation, settings.TagIDPath)
+               End Sub)
+    End Sub
 End Class

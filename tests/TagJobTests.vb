@@ -31,6 +31,7 @@ Public Class TagJobTests
                    Assert.True(Ui.WaitFor(Function() clock.btnSetClock.Enabled))
                    Dialogs.Answer(Function(f) TypeOf f Is frmMbox AndAlso Dialogs.Click(f, button))
                    clock.btnSetClock.PerformClick()
+                   Assert.True(clock.btnCancel.Enabled)
                    clock.Close()
                    Assert.False(cRam.UpdateTagTime)
                    offset = DateTime.Now - cRam.TagDateTime
