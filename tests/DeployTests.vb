@@ -58,7 +58,7 @@ Public Class DeployTests
                                       Return Dialogs.Click(f, "Apply")
                                   End Function)
                    wizard.RadDummyDeployTag.Checked = True
-                   wizard.Close()
+                   wizard.BtnNext.PerformClick()
                    Deployment.PlanOneBlock()
                    Dim second As mdGlobals.DataSet = mdGlobals.DataBlocks(0)
                    second.StartDOC += 1
@@ -74,7 +74,7 @@ Public Class DeployTests
                    Answers.ChooseFile(dpl)
                    complete.btn_Save.PerformClick()
                    Assert.Equal(2, File.ReadLines(dpl).Count(Function(l) l.StartsWith("Start Day of Century")))
-                   complete.Close()
+                   mdUtils.CloseAllForms()
                    TagStandIn.Start()
                End Sub)
     End Sub

@@ -132,8 +132,8 @@ Public Class DiveFilterTests
                    Deployment.SetTagClock(start.AddHours(2))
                    Dim bin As String = Path.Combine(Path.GetTempPath(), "divedownload.bin")
                    Deployment.Download(bin)
-                   Dim csv As String = File.ReadAllText(Path.ChangeExtension(bin, ".csv"))
-                   IO.File.Copy(Path.ChangeExtension(bin, ".csv"), "/tmp/dive-debug.csv", True)
+                   ' The dive's bytes (0x48) decode to 26.00 m and 8.063 °C; erased flash would give 117.84 m.
+                   Assert.Contains(start.AddHours(1).ToString("dd/MM/yyyy HH:mm:ss") & ".000,26.00,8.063", File.ReadAllText(Path.ChangeExtension(bin, ".csv")))
                End Sub)
     End Sub
 End Class
