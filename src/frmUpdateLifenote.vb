@@ -164,6 +164,14 @@ Public Class frmUpdateLifenote
 
 
 
+    Private Sub btn_Connect_Click(sender As System.Object, e As System.EventArgs) Handles btn_Connect.Click
+        ' Reconnecting reads the updated notebook back; its ID is the previous ID of the next update.
+        If Not cComms.Connect(False) Then
+            txtFileEntry2.Text = cLifeNote.TagID
+            btn_Updatenotebook.Enabled = True
+        End If
+    End Sub
+
     Private Sub btn_Close_Click(sender As System.Object, e As System.EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub

@@ -33,22 +33,22 @@ Public Class EngineeringTests
                    Host.ConnectNewTag()
                    Dim allocation As String = Path.Combine(Path.GetTempPath(), "allocation.csv")
                    File.WriteAllText(allocation, "A00123,P00001,01/01/2026,DST450" & vbCrLf)
+                   Dim form As New frmUpdateLifenote
+                   form.Show()
+                   Assert.Equal("Tag_Number_Allocation.csv", form.lblpath.Text)
+                   Answers.ChooseFile(allocation)
+                   Ui.Invoke(form, "Label4_Click", form, EventArgs.Empty)
                    For Each expected As String In {"A00124", "A00125"}
                        Dim previous As String = cLifeNote.TagID
-                       Dim form As New frmUpdateLifenote
-                       form.Show()
-                       If expected = "A00124" Then Assert.Equal("Tag_Number_Allocation.csv", form.lblpath.Text)
-                       Answers.ChooseFile(allocation)
-                       Ui.Invoke(form, "Label4_Click", form, EventArgs.Empty)
                        Ui.Invoke(form, "Label3_Click", form, EventArgs.Empty)
                        Assert.Equal(expected, form.lblNewID.Text)
                        form.btn_Updatenotebook.PerformClick()
-                       form.Close()
-                       Assert.False(cComms.Connect(False))
+                       form.btn_Connect.PerformClick()
                        Assert.Equal(expected, cLifeNote.TagID)
                        Assert.Equal(previous, cLifeNote.ProductionID)
                    Next
-                   Assert.Equal(3, File.ReadAllLines(allocation).Length)
+                   form.Close()
+                   Assert.StartsWith("A00125,A00124,", File.ReadAllLines(allocation).Last())
                End Sub)
     End Sub
 End Class
