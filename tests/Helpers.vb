@@ -71,7 +71,9 @@ Public Module Dialogs
     Private WithEvents pTimer As System.Windows.Forms.Timer
     Private ReadOnly pAnswered As New HashSet(Of Form)
 
+    ''' <summary>Starts answering; answers that an earlier run left unused are dropped.</summary>
     Public Sub Watch()
+        pAnswers.Clear()
         If pTimer IsNot Nothing Then Exit Sub
         pTimer = New System.Windows.Forms.Timer With {.Interval = 50}
         pTimer.Start()

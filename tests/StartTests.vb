@@ -15,13 +15,14 @@ Public Class StartTests
     Public Sub SettingsAreSavedAtShutdownWithTheirDefaultsKept()
         Ui.Run(Sub()
                    Dim settings As G5_Host.My.MySettings = G5_Host.My.MySettings.Default
-                   Dim allocation As String = settings.TagIDPath
+                   settings.Reset()
+                   settings.CommPort = TagStandIn.Port
                    settings.Left = 123
                    Ui.Invoke(G5_Host.My.MyProject.Application, "OnShutdown")
                    settings.Reload()
                    Assert.Equal(123, settings.Left)
                    Assert.Equal(TagStandIn.Port, settings.CommPort)
-                   Assert.Equal(allocation, settings.TagIDPath)
+                   Assert.Equal("Tag_Number_Allocation.csv", settings.TagIDPath)
                End Sub)
     End Sub
 End Class
