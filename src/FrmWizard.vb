@@ -407,6 +407,8 @@ Public Class frmWizard
             For x = 0 To UBound(DataBlocks)
                 DataBlocks(x).StartDOC += Time_Diff
                 DataBlocks(x).StopDOC += Time_Diff
+                DataBlocks(x).StartDate += Time_Diff
+                DataBlocks(x).StopDate += Time_Diff
             Next
 
             Me.Visible = True

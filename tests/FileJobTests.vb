@@ -21,6 +21,8 @@ Public Class FileJobTests
                        ReDim blocks(i).Resolution(7)
                        blocks(i).StartDOC = today - 10 + 3 * i
                        blocks(i).StopDOC = blocks(i).StartDOC + 2
+                       blocks(i).StartDate = blocks(i).StartDOC
+                       blocks(i).StopDate = blocks(i).StopDOC
                        blocks(i).Rate = 60
                        blocks(i).Sensors = 6
                    Next
@@ -42,6 +44,8 @@ Public Class FileJobTests
                    Ui.Invoke(wizard, "btnChooseFile_Click", wizard, EventArgs.Empty)
                    Assert.Equal({today + 5, today + 8}, mdGlobals.DataBlocks.Select(Function(b) CInt(b.StartDOC)))
                    Assert.Equal({today + 7, today + 10}, mdGlobals.DataBlocks.Select(Function(b) CInt(b.StopDOC)))
+                   Ui.Invoke(Host.Forms.frmBlockSetup, "btnSubmitBlock_Click", Nothing, EventArgs.Empty) ' Verify: the regime starts at the first block
+                   Assert.Equal(newStart, mdGlobals.RegimeStart)
                    Assert.False(mdUtils.FormExists("WIZARD"))
                    Host.Forms.frmMissionParameters.btn_cancel.PerformClick()
                    Host.Main().DeployTag()
