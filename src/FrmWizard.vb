@@ -407,8 +407,8 @@ Public Class frmWizard
             For x = 0 To UBound(DataBlocks)
                 DataBlocks(x).StartDOC += Time_Diff
                 DataBlocks(x).StopDOC += Time_Diff
-                DataBlocks(x).StartDate += Time_Diff
-                DataBlocks(x).StopDate += Time_Diff
+                DataBlocks(x).StartDate = DataBlocks(x).StartDOC + (DataBlocks(x).StartTime / 10000)
+                DataBlocks(x).StopDate = DataBlocks(x).StopDOC + (DataBlocks(x).StopTime / 10000)
             Next
 
             Me.Visible = True
