@@ -317,7 +317,7 @@ Public Class clsDiveLogs
         BlockStr(2) = "Start Time"
         BlockStr(3) = "Samples"
         BlockStr(4) = "Size"
-        BlockStr(5) = "Index Pointer"""
+        BlockStr(5) = "Index Pointer"
         BlockStr(6) = "Data Pointer"
         x.headers(BlockStr)
         DiveCount = 1

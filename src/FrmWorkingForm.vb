@@ -126,9 +126,8 @@ Public Class FrmWorkingForm
         ' Fix for using 0 as initializer. (it now uses -1) 
         ' This prevents the first iteration from increasing count.
         If p < 0 Then
-            ' A negative p steps the bar by one, and a step past Maximum raises
-            ' ArgumentOutOfRangeException.
-            pbar.Value += 1
+            ' A negative p steps the bar by one; at Maximum it stays there.
+            If pbar.Value < pbar.Maximum Then pbar.Value += 1
             Return
         End If
 

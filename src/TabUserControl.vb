@@ -566,7 +566,7 @@ Public Class TabUserControl
             ' Rates of an hour or more lose their seconds and are edited as HH:mm. Setting Value
             ' here raises this handler again, and the second pass makes no change.
             If .Value.Hour >= 1 Then
-                .CustomFormat = "HH':'mm'"
+                .CustomFormat = "HH':'mm"
                 .Format = DateTimePickerFormat.Custom
                 lblSampleFormat.Text = "(HH:mm)"
                 .Value = New DateTime(2000, 1, 1, .Value.Hour, .Value.Minute, 0)
@@ -603,7 +603,7 @@ Public Class TabUserControl
         frmBlockSetup.Form_Lock()
     End Sub
 
-    Private Sub txtRepeatRate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRepeatRate.KeyPress
+    Private Sub txtRepeatRate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRepeatRate.KeyPress, txtRepeatCount.KeyPress
         If Asc(e.KeyChar) <> 8 Then
             If Asc(e.KeyChar) > 57 Or Asc(e.KeyChar) < 48 Then
                 e.Handled = True
@@ -870,9 +870,8 @@ Public Class TabUserControl
         Dim ApSuperCap_DeviceId As Integer = 0
         Dim curTab As TabUserControl
 
-        ' Resolutions below are set through the control in the first tab page, which is not
-        ' necessarily this instance.
-        curTab = frmBlockSetup.BlocksTabControl.TabPages(ApSuperCap_DeviceId).Controls(0)
+        ' Resolutions below are set through this block's own control.
+        curTab = Me
 
         ' Calibration and verification fix their own schedule. Repeat and fast-rate setup are
         ' locked, and blocks cannot be added, removed or stepped through.
@@ -1025,10 +1024,10 @@ Public Class TabUserControl
                 mdGlobals.Cal_run = True
                 mdGlobals.Veri_Run = False
                 mdGlobals.Cal_Mode = 1
-                Cal_Veri_Setup()
-                ' Accelerometer correction is turned off so the Pressure/"Gee" coupling in
-                ' AccelCorrection_Sensors cannot re-check sensors that cal mode hid.
+                ' Accelerometer correction is turned off first so the Pressure/"Gee" coupling in
+                ' AccelCorrection_Sensors cannot re-check sensors that cal mode hides.
                 cDeploynote.AccelCorrection = False
+                Cal_Veri_Setup()
             Else
                 mdGlobals.Cal_run = False
                 mdGlobals.Cal_Mode = 0
@@ -1120,13 +1119,15 @@ Public Class TabUserControl
 
             Cal_Veri_Setup()
         Else
+            ' Ticking calibration unticks verification; calibration then sets up its own mode.
+            If chkCalibration.Checked Then Exit Sub
 
             ' reset to unticked options
             chkAirTest.Checked = False
             chkCalibration.Checked = False
             Cal_Conditional = False
             mdGlobals.Cal_AirTest = False
-            mdGlobals.Cal_run = True
+            mdGlobals.Cal_run = False
             mdGlobals.Veri_Run = False
             mdGlobals.Cal_Mode = 0
 
@@ -1138,7 +1139,7 @@ Public Class TabUserControl
 
     End Sub
 
-    Private Sub TabUserControl_Click(sender As Object, e As EventArgs) Handles Me.Click
+    Private Sub TabUserControl_Click(sender As Object, e As EventArgs)
         MessageBox.Show(CStr(frmBlockSetup.BlocksTabControl.Width))
 
         With frmBlockSetup.BlocksTabControl

@@ -41,6 +41,8 @@ Public Class UctlSensor
 
         Set(ByVal NewS As Boolean)
             pSensorState = NewS
+            ' The check box follows, and its handler sets the resolution buttons to match.
+            CheckBox1.Checked = NewS
         End Set
     End Property
 

@@ -77,7 +77,8 @@ Public  Class clsCalTables
     Sub Show(ByVal Tnum As Integer)
         Dim c() As Byte = Nothing
         Dim End_Byte As Integer
-        Get_Cal_Tables()
+        ' A loaded image file already holds its tables; only a connected tag is read here.
+        If cComms.SourceFileName = Nothing Then Get_Cal_Tables()
         Dim calTable As New frmGenList
         Dim Columns As Integer
         Dim LineString() As String
@@ -169,7 +170,7 @@ Public  Class clsCalTables
             fn.WriteLine("**** Calibration tables follow ****")
             fn.WriteLine("Temperature Compensation Table")
             For i As Integer = 0 To UBound(pTempComp) Step 2
-                fn.Write(CLng(pTempComp(i)) + CLng(pTempComp(i + 1)) * 256L)
+                fn.Write(BitConverter.ToInt16(pTempComp, i))
                 count = count + 1
                 If count < 16 Then
                     fn.Write(" , ")
@@ -182,7 +183,7 @@ Public  Class clsCalTables
             fn.WriteLine("Pressure Compensation Table")
             ' count is not reset because 4096 temperature values leave it at zero.
             For i As Integer = 0 To UBound(pPressureComp) Step 2
-                fn.Write(CLng(pPressureComp(i)) + CLng(pPressureComp(i + 1)) * 256L)
+                fn.Write(BitConverter.ToInt16(pPressureComp, i))
                 count = count + 1
                 If count < 16 Then
                     fn.Write(" , ")
@@ -219,7 +220,7 @@ Public  Class clsCalTables
                 Tmp = pClockComp(i) * 1.0 + pClockComp(i + 1) * 256.0 + pClockComp(i + 2) * 65536.0 + pClockComp(i + 3) * 16777216.0
                 If Tmp > 2147483647 Then
                     ' 4294967295 becomes 1 and is written as "-1".
-                    Tmp = CInt(System.Math.Pow(2, 32) - Tmp)
+                    Tmp = CLng(System.Math.Pow(2, 32) - Tmp)
                     fn.Write("-" & Tmp)
                 Else
                     fn.Write(Tmp)

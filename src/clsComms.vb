@@ -156,6 +156,7 @@ Public Class ClsComms
 				' allow some time for the port to fully open
 				Delay(50)
 			End With
+			Initialise_Comms = True
 		Catch Err_Ex As Exception
 			MsgBox(Err_Ex.Message, MsgBoxStyle.OkOnly)
 			Initialise_Comms = False
@@ -944,6 +945,8 @@ L0:
 
 		' Length field 0 asks for low speed and 1 for high speed.
 		If cComms.SendcmdBinary(eTagCommands.SETBAUDRATE, 0, desired_rate, eMemLocation.External, CommsType.SendingData) <> CommsResponse.CommsOK Then
+			' Clears the timeout so the next command's wait is not ended at once.
+			uarttimeout = False
 			Return True
 		End If
 		If rate = eCommsSpeed.HighSpeed Then

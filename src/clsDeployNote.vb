@@ -277,7 +277,7 @@ Public Class clsDeployNote
             strLine(2) = "Chip Number"
             strLine(3) = Int(pDeployedFastLogPtr / (cIDBlock.PagesPerChip * cIDBlock.BytesPerPage)).ToString
             strLine(4) = "Page"
-            strLine(5) = Int(pDeployedFastLogPtr / (cIDBlock.BytesPerPage Mod cIDBlock.PagesPerChip)).ToString
+            strLine(5) = (Int(pDeployedFastLogPtr / cIDBlock.BytesPerPage) Mod cIDBlock.PagesPerChip).ToString
             strLine(6) = "Byte"
             ' With 512-byte pages, pointer 1300 is byte 276 of its page.
             strLine(7) = (pDeployedFastLogPtr Mod cIDBlock.BytesPerPage).ToString
@@ -528,7 +528,8 @@ Public Class clsDeployNote
         Dim i As Integer
         Dim localSize As Integer
         'Get the size used by the deployment blocks
-        For i = 0 To pDeployNoteBlocks - 1
+        ' At most ten records fit the note, whatever a corrupt count says.
+        For i = 0 To Math.Min(pDeployNoteBlocks, 10) - 1
             ' Bytes 24 and 25 of record i are that block's RepeatCount (records start after the
             ' 2-byte count). A count of 3 adds 3 blocks, and a count of 0 still adds 1 for the
             ' block itself.

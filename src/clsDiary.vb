@@ -35,12 +35,13 @@ Public Class clsDiary
         If cComms.SourceFileName = "" Then ' only get it off the tag if we are connected
 ReadNextBlock:
             Do
-                cComms.GetSectorBlockBinary("Reading diary", cIDBlock.DiaryOffset + dataidx, CUShort(BlockSize), 1, ClsComms.eMemLocation.External, B)
+                If cComms.GetSectorBlockBinary("Reading diary", cIDBlock.DiaryOffset + dataidx, CUShort(BlockSize), 1, ClsComms.eMemLocation.External, B) Then Return True
                 'Check if we have  anything in the memory block read
 Lookforbyte:
                 ' A block with any byte other than &HFF is copied whole and the next block is
                 ' read. A block that is entirely &HFF ends the read. The copy is made before the
-                ' bound check, so the buffer must hold a whole number of blocks.
+                ' bound check, so the buffer must hold a whole number of blocks. dataidx is
+                ' relative to DiaryOffset, so the next block is read only while it fits the area.
                 For i = 0 To B.GetUpperBound(0)
                     If B(i) = &HFF Then
                         'nothing read so forget it
@@ -48,7 +49,7 @@ Lookforbyte:
                     Else
                         Array.ConstrainedCopy(B, 0, pDiaryData, dataidx, B.Length)
                         dataidx += BlockSize
-                        If dataidx <= cIDBlock.DeployNoteOffset Then
+                        If dataidx + cIDBlock.DiaryOffset < cIDBlock.DeployNoteOffset Then
                             GoTo ReadNextBlock
                         Else
                             MsgBox("Problem with diary recovery")
@@ -170,7 +171,8 @@ Lookforbyte:
             Next
         End If
 
-        pDaylogData = Nothing
+        ' The cached diary is dropped so the next GetDiary reads the new entry back.
+        pDiaryData = Nothing
         Return True
     End Function
     ''' <summary>
@@ -200,6 +202,8 @@ Lookforbyte:
         Dim deploymentmarker As Integer
         Dim EntryDate As Date
         DaysAlive = 0
+        DiaryEvents.Clear()
+        DaySummaries.Clear()
         BattMin = &H1000
         PagesWritten = 0
         Do
@@ -242,9 +246,9 @@ Lookforbyte:
                     i += 16
                 End If
             ElseIf BufferIdentifier = eDiaryType.eDeploy Then
-                ' A marker of 0 is taken as no open deployment, so a deployment at index 0 is
-                ' closed only by the check after the loop.
-                If deploymentmarker Then
+                ' A marker of 0 is an open deployment only when entry 0 is a deployment, as in
+                ' the check after the loop.
+                If deploymentmarker <> 0 OrElse (DiaryEvents.Count > 0 AndAlso DiaryEvents(0).DiaryType = eDiaryType.eDeploy) Then
                     DiaryEvents(deploymentmarker).DiaryDays = dayscale
                     DaysAlive += dayscale
                 End If
@@ -359,8 +363,12 @@ Lookforbyte:
                 deploymentmarker = DiaryEvents.Count - 1
                 LastDeploy = deploymentmarker
                 dayscale = 0
-                ' This step is 8 bytes for every firmware version.
-                i += 8
+                ' Like the other entries, this one is padded to 16 bytes from firmware 3.9.
+                If cIDBlock.FirmwareVersionNo < 3.9 Then
+                    i += 8
+                Else
+                    i += 16
+                End If
             Else
                 Exit Do
 
@@ -398,7 +406,7 @@ Lookforbyte:
             ADDR = data2(0) + (data2(1) * 256)
             If i + cIDBlock.DiaryOffset <> ADDR Then
                 'assume it is the second extra entry added by the tag erroneously 
-                If cComms.WriteData("", cIDBlock.DayLogPtrAddr, CUShort(i), eWriteOptions.Write_Validate) Then
+                If cComms.WriteData("", cIDBlock.DayLogPtrAddr, CUShort(i + cIDBlock.DiaryOffset), eWriteOptions.Write_Validate) Then
                     MsgBox(" Failed to correct the diary pointer")
                     Return
                 End If
@@ -600,7 +608,7 @@ Lookforbyte:
         Index2 = DiaryEvents(LastDeploy).DayLogIndex
         If G_HostMode <> eHostVersion.EngineeringMode Then
             'don't show the diagnostic text just the minimum
-            If LastShipped = 0 Then
+            If LastShipped = DiaryEvents.Count - 1 Then
                 fn.WriteLine("Tag has not been used since shipping")
                 fn.WriteLine()
                 Exit Sub
@@ -687,7 +695,7 @@ Lookforbyte:
         'This code should really be in a class of its own - but as its a small amount of code it is a quick fix.
         Dim Data As String = cLifeNote.TagID & ","   'select additional data to put in the spread sheet.
         Dim Data2(SUMMARYRECORDSIZE - 1) As Byte
-        Dim fn As String = "D:\Alex's tags.csv"
+        Dim fn As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "Alex's tags.csv")
         Dim f As IO.StreamWriter
         If Not IO.File.Exists(fn) Then
             'create the file with headers

@@ -218,7 +218,6 @@ Public Class clsIDBlock
         ' The same three-slot array serves as the column headings and then as the buffer for each
         ' row.
         Dim headings(2) As String
-        frmIDShow = New frmGenList
         If cComms.TagConnected = False And cComms.SourceFileName = vbNullString Then
             MsgBox("Tag not connected or binary file not opened", MsgBoxStyle.Information)
         Else
@@ -227,6 +226,7 @@ Public Class clsIDBlock
                 frmIDShow.WindowState = FormWindowState.Normal
                 Exit Sub
             Else
+                frmIDShow = New frmGenList
                 headings(0) = "Description"
                 headings(1) = "Value"
                 headings(2) = "Hex Value"
@@ -377,31 +377,31 @@ Public Class clsIDBlock
                 Case 0
                     Return (pHardwareVersion)
                 Case 1
-                    Return (IIf((pHardwareVersion And &H2), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H2), 1, 0))
                 Case 2
-                    Return (IIf((pHardwareVersion And &H4), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H4), 1, 0))
                 Case 3
-                    Return (IIf((pHardwareVersion And &H8), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H8), 1, 0))
                 Case 4
-                    Return (IIf((pHardwareVersion And &H10), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H10), 1, 0))
                 Case 5
-                    Return (IIf((pHardwareVersion And &H20), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H20), 1, 0))
                 Case 6
-                    Return (IIf((pHardwareVersion And &H40), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H40), 1, 0))
                 Case 7
-                    Return (IIf((pHardwareVersion And &H80), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H80), 1, 0))
                 Case 8
-                    Return (IIf((pHardwareVersion And &H100), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H100), 1, 0))
                 Case 9
-                    Return (IIf((pHardwareVersion And &H200), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H200), 1, 0))
                 Case 10
-                    Return (IIf((pHardwareVersion And &H400), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H400), 1, 0))
                 Case 11
-                    Return (IIf((pHardwareVersion And &H800), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H800), 1, 0))
                 Case 12
-                    Return (IIf((pHardwareVersion And &H1000), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H1000), 1, 0))
                 Case 13
-                    Return (IIf((pHardwareVersion And &H2000), "True", "False"))
+                    Return (IIf((pHardwareVersion And &H2000), 1, 0))
                 Case 14
                     Return (IIf((pHardwareVersion And &H4000), 1, 0))
                 Case 15

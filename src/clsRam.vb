@@ -846,10 +846,10 @@ Public Class clsRam
 
         'finally fetch and display the daylogpointer from Ram
         GetRamByte(cIDBlock.DayLogPtrAddr + 1, fbbase)
-        ' High byte first, then low. Neither is padded, so &H12 and &H05 show as "125".
+        ' High byte first, then the low byte padded to two digits, so &H12 and &H05 show as "1205".
         ptrHex = Hex(fbbase(0).ToString)
         GetRamByte(cIDBlock.DayLogPtrAddr, fbbase)
-        ptrHex = ptrHex & Hex(fbbase(0).ToString)
+        ptrHex = ptrHex & Hex(fbbase(0).ToString).PadLeft(2, "0"c)
         hed(0) = "DayLog Pointer"
         hed(1) = ptrHex
         hed(2) = Hex(cIDBlock.DayLogPtrAddr)

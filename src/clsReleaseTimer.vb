@@ -86,7 +86,8 @@ Public Class clsReleaseTimer
         pDaysToGo = DateDiff(DateInterval.Day, dtpPrev, ReleaseDateAndTime)
 
         ReleaseDateAndTime = New Date(ReleaseDateAndTime.Year, ReleaseDateAndTime.Month, ReleaseDateAndTime.Day, ReleaseTime, 0, 0)
-        If HoursToGo > 32768 Then
+        ' The limit is on the whole time to release, in hours, as the release date picker's.
+        If pDaysToGo * 24 + HoursToGo > 32768 Then
             MessageBox.Show("Release timer out of range", "Release Timer Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             SetPopOffTimer = True
             Exit Function

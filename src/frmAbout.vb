@@ -11,8 +11,8 @@ Public Class frmAbout
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        lblTitle.Text = "Version " & My.Application.Info.Title
-        lblVersion.Text = My.Application.Info.Version.ToString
+        lblTitle.Text = My.Application.Info.Title
+        lblVersion.Text = "Version " & My.Application.Info.Version.ToString
         Me.Text = "About"
         Me.lblLink.Text = "http://www.instruments.example"
 

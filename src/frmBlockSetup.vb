@@ -165,13 +165,15 @@ Public Class frmBlockSetup
         ptab = CType(BlocksTabControl.TabPages(BlocksTabControl.TabPages.Count - 1).Controls.Item(0), TabUserControl)
 
 
-        NewBlock = True
-
         ' At most 10 blocks.
         If BlocksTabControl.TabPages.Count = 10 Then
             MsgBox("Maximum number of blocks reached")
             Exit Sub
         End If
+
+        ' The new block is unverified, so Add and Next stay locked until it is verified.
+        NewBlock = True
+        Form_Lock()
 
         ' Grows the block array by one. Each new block gets 8 resolution slots (0 to 7), as in
         ' Load.
@@ -799,9 +801,9 @@ Public Class frmBlockSetup
             Next
             HourGlass()
 
-            ' A zero in either field clears both, so a repeat always needs both a count and a
-            ' rate.
-            If pTab.txtRepeatCount.Text = "0" Or pTab.txtRepeatRate.Text = "0" Then pTab.txtRepeatRate.Text = "0" : pTab.txtRepeatCount.Text = "0"
+            ' A zero or blank in either field clears both, so a repeat always needs both a count
+            ' and a rate.
+            If Val(pTab.txtRepeatCount.Text) = 0 Or Val(pTab.txtRepeatRate.Text) = 0 Then pTab.txtRepeatRate.Text = "0" : pTab.txtRepeatCount.Text = "0"
 
             .RptCount = Val(pTab.txtRepeatCount.Text)
             .RptRate = Val(pTab.txtRepeatRate.Text)
@@ -850,6 +852,7 @@ Public Class frmBlockSetup
             Else
                 ' Pointers are cumulative: each block starts where the previous block's Size ends.
                 ' FastSize is not included in the pointers.
+                DataBlocks(0).Pointer = 0
                 For I = 1 To UBound(DataBlocks)
                     DataBlocks(I).Pointer = DataBlocks(I - 1).Pointer + DataBlocks(I - 1).Size
                 Next

@@ -135,6 +135,7 @@ Public Class frmClockSet
         If Not MBox_Check Then
             oForm.ShowDialog()
         End If
+        oForm.Dispose()
         If oForm.Mbox_Reply = "NO" Then Exit Sub
         ' Cancel is disabled so the form is not closed while the clock is being set.
         btnCancel.Enabled = False
@@ -144,6 +145,8 @@ Public Class frmClockSet
         Do While InstantTagTime.Second >= 55
             ' DoEvents lets MyTimer_Tick refresh InstantTagTime; without it the loop never ends.
             System.Windows.Forms.Application.DoEvents()
+            ' A tick that closes the form (failed tag read or countdown) ends the refreshes.
+            If IsDisposed Then Exit Sub
         Loop
 
         ' When manual is off, PC time goes into the picker so both modes set from one value.

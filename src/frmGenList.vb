@@ -83,8 +83,6 @@ Public Class frmGenList
         If String.IsNullOrEmpty(vNewValue(0)) Then
             Li.Text = Nothing
         Else
-            ' A value such as "1-2" passes IsNumber, and Val then reads only its leading number,
-            ' so it shows as 1.
             If IsNumber(vNewValue(0)) Then
                 Li.Text = Val(vNewValue(0)).ToString(ItemFormat(0))
             Else
@@ -243,12 +241,12 @@ Public Class frmGenList
         Me.Width = CInt(w)
     End Sub
     Private Function IsNumber(ByVal n As String) As Boolean
-        ' An empty string counts as a number here, and so do "-" and ".".
+        ' Only a single number, such as "-1.5", counts; "1-2" or "1.2.3" is shown as text.
         Dim validlist As String = "-.0123456789"
         For i As Integer = 0 To Len(n) - 1
             If Not validlist.Contains(n(i)) Then Return False
         Next i
-        Return True
+        Return Double.TryParse(n, Globalization.NumberStyles.AllowLeadingSign Or Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, Nothing)
     End Function
 
     'the following functions reports the properties of the form

@@ -414,7 +414,12 @@ Public Class frmMDIMain
                 End If
             Else 'myFileInfo.Length < EndByte
                 If myFileInfo.Exists Then
-                    Part_Download(myFileInfo.Length, FileP)
+                    ' Part_Download returns True when the file belongs to another tag.
+                    If Part_Download(myFileInfo.Length, FileP) Then
+                        mdUtils.CloseAllForms()
+                        mdUtils.Normal()
+                        Exit Sub
+                    End If
                 End If
             End If
         End If
@@ -825,9 +830,10 @@ Public Class frmMDIMain
         Dim val As Integer
 
         tmp = InputBox("Enter Ram Address (decimal)", "Ram Address", 0)
-        If tmp = "" OrElse tmp = 1 Then Exit Sub
+        If tmp = "" Then Exit Sub
         addr = tmp
         tmp = InputBox("Enter Ram Value (decimal)", "Ram Value", 0)
+        If tmp = "" Then Exit Sub
         val = tmp
 
         cComms.WriteData("", addr, val, eWriteOptions.Write_Only)
@@ -911,6 +917,7 @@ Public Class frmMDIMain
                     ' tag state.
                     If cLifeNote.SetLifeNote(False) Then
                         MessageBox.Show("Problem updating sensors, please re-try")
+                        Normal()
                         Exit Sub
                     End If
 
@@ -919,6 +926,7 @@ Public Class frmMDIMain
                 End If
             End If
         End If
+        Normal()
     End Sub
 
     Private Sub Panel_Connect_Paint(sender As Object, e As PaintEventArgs) Handles Panel_Connect.Paint
@@ -947,7 +955,7 @@ Public Class frmMDIMain
         End If
     End Sub
 
-    Private Sub Part_Download(FileSize As Integer, fn As String)
+    Private Function Part_Download(FileSize As Integer, fn As String) As Boolean
         'given the filesize work out how many sectors and how many blocks of data are outstanding that must be downloaded
         'test if remaining download has IDBlock and external memory requires downloading.
         'may be possible to resume download of ID block
@@ -968,7 +976,7 @@ Public Class frmMDIMain
             mdUtils.OpenBinaryFile(fn, True)
             If Not cLifeNote.TagID = TagSNtmp Then
                 MessageBox.Show("The connected tag does not match the selected binary file", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Exit Sub
+                Return True
             End If
 
             'new fill the download map as appropriate
@@ -985,7 +993,7 @@ Public Class frmMDIMain
             ' One row is filled for each Size bytes already in the file past the header, so rows
             ' beyond the downloaded length keep their default values.
             Dim Ubound As Integer = G_DownloadMap2.GetUpperBound(0)
-            Dim Size As Integer = CInt((cIDBlock.TotalTagBytes / Ubound))
+            Dim Size As Integer = CInt((cIDBlock.TotalTagBytes / (Ubound + 1)))
             Dim cnt As Integer = 0
             Dim i As Integer = 0
             For i = 0 To RemainingBytes - 1 Step Size
@@ -1004,8 +1012,8 @@ Public Class frmMDIMain
                 cnt += 1
             Next
         End If
-
-    End Sub
+        Return False
+    End Function
 
     Public Sub ViewExtPage()
         Dim PageNo As Long
@@ -1059,6 +1067,7 @@ Public Class frmMDIMain
             ElseIf intSelect = vbYes Then
                 Show = False
             Else
+                Normal()
                 Exit Sub
             End If
         End If
@@ -1075,7 +1084,7 @@ Public Class frmMDIMain
 
         myGenList.Hide()
 
-        If PageNo = cIDBlock.DeployNoteOffset / cIDBlock.BytesPerPage And Show Then
+        If PageNo = cIDBlock.DeployNoteOffset And Show Then
             Dim cnt As Integer = (pBuffer(0) + pBuffer(1) * 256)
             myGenList.Tag = "DEPLOYNOTEVIEW"
             myGenList.Text = "Retrieved Deployment Notebook Data"

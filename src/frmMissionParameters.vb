@@ -76,7 +76,7 @@ Public Class frmMissionParameters
             DTRealeaseDate.MaxDate = DateAdd(DateInterval.Hour, 32768, Now)
             ReleaseDateAndTime = DateAdd(DateInterval.Hour, cReleaseTimer.HoursToGo, Now)
             TrimTime(ReleaseDateAndTime)
-            DTRealeaseDate.Value = DTRealeaseDate.MaxDate
+            DTRealeaseDate.Value = ReleaseDateAndTime
 
             DTPickerReleaseTime.CustomFormat = "HH':'mm"
             DTPickerReleaseTime.Format = DateTimePickerFormat.Custom
@@ -220,7 +220,7 @@ Public Class frmMissionParameters
             chkFastInhibit.Checked = False
             chkFastInhibit.Enabled = False
             LogWetDry = False
-            ToolTip_chkFastInhibit.SetToolTip(chkFastInhibit, "Logging of wet and dry times for the deployment will be disabled - check to re-enable")
+            ToolTip_chkWetSensor.SetToolTip(chkWetSensor, "Logging of wet and dry times for the deployment will be disabled - check to re-enable")
         End If
     End Sub
 
@@ -302,6 +302,8 @@ Public Class frmMissionParameters
 
         ReleaseDateAndTime = DateAdd(DateInterval.Hour, 32768, Now)
         TrimTime(ReleaseDateAndTime)
+        ' The limit moves on with the clock, as the reset value does.
+        DTRealeaseDate.MaxDate = DateAdd(DateInterval.Hour, 32768, Now)
         DTRealeaseDate.Value = ReleaseDateAndTime
         If cReleaseTimer.SetPopOffTimer Then
             WarningMessage("Pop-Off timer not reset")

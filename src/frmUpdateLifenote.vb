@@ -79,7 +79,8 @@ Public Class frmUpdateLifenote
 
     Private Sub btn_Updatenotebook_Click(sender As System.Object, e As System.EventArgs) Handles btn_Updatenotebook.Click
         cLifeNote.PressureRange = ComboPRange.SelectedValue
-        cLifeNote.TempOffset = combo_tempOffset.Items.Item(combo_tempOffset.SelectedIndex)
+        ' With no offset picked, the notebook keeps its own.
+        If combo_tempOffset.SelectedIndex <> -1 Then cLifeNote.TempOffset = combo_tempOffset.Items.Item(combo_tempOffset.SelectedIndex)
         OldTagID = cLifeNote.TagID
         NewTagID = lblNewID.Text
         FileEntry = lblNewID.Text  '//new tag ID

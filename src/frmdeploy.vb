@@ -505,8 +505,20 @@ Public Class frmdeploy
             Deploydata(255) = Int(HostFLogPtr / (2 ^ 24)) And 255
         Catch ex As Exception
             MessageBox.Show("4:Check compile deployment notebook info " & ex.Message & ex.Source.ToString)
+            ' Nothing is written with an incomplete notebook.
+            Me.Enabled = True
+            Exit Sub
         End Try
         Try
+            ' A retry is checked before the download flag is set, so a cancelled retry leaves the
+            ' tag's flag as it was.
+            If DeployFailed = True And cComms.NoTag_Setup = False Then
+                If cLifeNote.CheckSameTag Then
+                    MsgBox("This tag does not have the same Serial Number as the tag that prevously failed please re insert the failed tag.", MsgBoxStyle.YesNo)
+                    Me.Enabled = True
+                    Exit Sub
+                End If
+            End If
             If Not cIDBlock.FirmwareVersionNo < 3 Then
                 If Not cComms.NoTag_Setup Then
                     ' The download flag is set before anything else is written, so an interrupted
@@ -516,13 +528,6 @@ Public Class frmdeploy
                         Me.Enabled = True
                         Exit Sub
                     End If
-                End If
-            End If
-            If DeployFailed = True And cComms.NoTag_Setup = False Then
-                If cLifeNote.CheckSameTag = False Then
-                    MsgBox("This tag does not have the same Serial Number as the tag that prevously failed please re insert the failed tag.", MsgBoxStyle.YesNo)
-                    Me.Enabled = True
-                    Exit Sub
                 End If
             End If
             ' This is set before the write sequence and cleared only on full success. Any failure

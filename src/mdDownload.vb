@@ -215,7 +215,7 @@ Module mdDownload
                             Case Is = 0 ' unused or blank memory, write ones to the file save time
                                 If G_DownloadMap2(OuterLoop, 1) = 7 Then ' block already downloaded
                                 Else
-                                    FrmWorkingForm.Prompt("Downloading Block " + (OuterLoop + 1).ToString + " of " + G_DownLoadMap.GetUpperBound(0).ToString)
+                                    FrmWorkingForm.Prompt("Downloading Block " + (OuterLoop + 1).ToString + " of " + (G_DownLoadMap.GetUpperBound(0) + 1).ToString)
                                     Bin_Writer.Write(BlankSector)
                                     G_DownloadMap2(OuterLoop, 1) = 7
                                 End If
@@ -232,7 +232,7 @@ Module mdDownload
                                         FrmWorkingForm.Close()
                                         Return True
                                     Else
-                                        FrmWorkingForm.Prompt("Downloading Block " + (OuterLoop + 1).ToString + " of " + G_DownLoadMap.GetUpperBound(0).ToString)
+                                        FrmWorkingForm.Prompt("Downloading Block " + (OuterLoop + 1).ToString + " of " + (G_DownLoadMap.GetUpperBound(0) + 1).ToString)
                                         Bin_Writer.Write(DR)
                                         G_DownloadMap2(OuterLoop, 1) = 7
                                     End If
@@ -410,13 +410,13 @@ Module mdDownload
 
                     TagComment = "NOTE :- This tag was running in XT Calibration Mode"
                     cLifeNote.TempOffset = G_TemperatureOffset
-                    If Not cLifeNote.SetLifeNote(False) Then
+                    If cLifeNote.SetLifeNote(False) Then
                         MsgBox("Unable to post temperature offset to the tag")
                         Return True
                     End If
                 Else
                     MsgBox("Trying to perform a Calibration download on a tag that" + vbNewLine + "has been deployed in Normal logging mode!")
-                    Exit Function
+                    Return True
                 End If
 
 
@@ -796,7 +796,7 @@ Module mdDownload
                 ' A dive with size 0 gets no column header line.
                 If dive.size <> 0 Then
                     'check if any of the GeeX Y Z  are updated
-                    If cLifeNote.GeeX_Correction > 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable Then
+                    If cLifeNote.GeeX_Correction <> 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable Then
                         For i = 0 To sensors.GetUpperBound(0)
                             If sensors(i).Enabled = True And (sensors(i).SensorName.Contains("Gee")) Then
                                 HD = HD & "," & sensors(i).SensorName & "," & sensors(i).SensorName & "_Corrected"
@@ -835,7 +835,7 @@ Module mdDownload
                 End If
                 .WriteLine("Data points available = " & depblock.NoOfSamples)
                 'check if any of the GeeX Y Z  are updated
-                If cLifeNote.GeeX_Correction > 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable Then
+                If cLifeNote.GeeX_Correction <> 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable Then
                     For i = 0 To sensors.GetUpperBound(0)
                         If sensors(i).Enabled = True And (sensors(i).SensorName.Contains("Gee")) Then
                             HD = HD & "," & sensors(i).SensorName & "," & sensors(i).SensorName & "_Corrected"
@@ -900,7 +900,7 @@ Module mdDownload
 
                         Else
 
-                            If (j.SensorName.Contains("Gee")) And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable = True Then
+                            If (j.SensorName.Contains("Gee")) And cLifeNote.GeeX_Correction <> 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable = True Then
                                 If Not (cLifeNote.GeeX_Correction = 0) Then
                                     'find if it is 
                                     'x, y or z
@@ -994,7 +994,7 @@ Module mdDownload
                 temp_result = Nothing
                 For Each j In s
                     If j.Enabled Then
-                        If (j.SensorName.Contains("Gee")) And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable = True Then
+                        If (j.SensorName.Contains("Gee")) And cLifeNote.GeeX_Correction <> 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable = True Then
                             If Not (cLifeNote.GeeX_Correction = 0) Then
                                 'find if it is 
                                 'x, y or z

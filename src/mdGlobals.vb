@@ -271,14 +271,15 @@ Public Module mdGlobals
     Public Enum eTagFixedRam
         ''' <summary>
         ''' TAGDOC, TAGTOD, TAGSECS and TAGMODE equal Tagdoc, Tagtod, Tagnavcount and mode.
-        ''' MODE2FLAGS (1070) is &amp;H42E, the same as Mode2.
+        ''' MODE2FLAGS (1070) and MODE3FLAGS (1071) are &amp;H42E and &amp;H42F, the same as Mode2
+        ''' and Mode3.
         ''' </summary>
         TAGDOC = &H20C
         TAGTOD = &H20A
         TAGSECS = &H207
         TAGMODE = &H20F
         MODE2FLAGS = 1070
-        MODE3FLAGS = 559
+        MODE3FLAGS = 1071
 
     End Enum
     'This identifies the Tags mode, i.e. standard or fast logging

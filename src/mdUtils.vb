@@ -120,12 +120,15 @@ Module mdUtils
     ''' Short limits the wait to 32767 ms; a Windows Forms timer rejects an interval below 1.
     ''' </summary>
     Public Sub Delay(ByVal s As Short) 'ms
-        t = New Timer
+        ' Each call waits on its own timer, so a call made from an event handled during the wait
+        ' does not end or replace this one.
+        Dim t As New Timer
+        AddHandler t.Tick, AddressOf t_Tick
         t.Tag = "Delay"
         t.Interval = s 'delay in ms
         t.Enabled = True
         t.Start()
-        ' DoEvents lets other UI events run while waiting, so handlers may re-enter this module
+        ' DoEvents lets other UI events run while waiting, so handlers may call Delay again
         ' before the tick clears the tag.
         Do While t.Tag Is "Delay"
             My.Application.DoEvents()
@@ -135,6 +138,7 @@ Module mdUtils
     End Sub
 
     Private Sub t_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles t.Tick
+        Dim t As Timer = CType(sender, Timer)
         t.Stop()
         t.Enabled = False
         t.Tag = Nothing
@@ -211,9 +215,8 @@ Module mdUtils
         Dim v As Version
 
         v = My.Application.Info.Version
-        ' Printed as Major, MajorRevision, Minor, MinorRevision; MajorRevision and MinorRevision
-        ' are the high and low 16 bits of Revision.
-        GetHostVersionNumber = "V" & v.Major.ToString & "." & v.MajorRevision.ToString & "." & v.Minor.ToString & "." & v.MinorRevision.ToString
+        ' Printed as Major.Minor.Build.Revision, so 1.2.3.4 gives V1.2.3.4.
+        GetHostVersionNumber = "V" & v.Major.ToString & "." & v.Minor.ToString & "." & v.Build.ToString & "." & v.Revision.ToString
 
     End Function
 
@@ -636,7 +639,7 @@ Module mdUtils
         ' Scales 12 bits to 16 bits before the sign test; 4095 becomes 65520 and then -16, which
         ' is about -0.00098 at G2_0.
         G = G * 16
-        G = If(G > 32768, G - 65536, G)
+        G = If(G >= 32768, G - 65536, G)
         Select Case cDeploynote.GRange
             Case eMMA_Grange.G2_0
                 Accel16bit = (G * 4 / 65536)
@@ -657,7 +660,7 @@ Module mdUtils
 
         G = G * 16
         ' A GyroRange not listed returns 0. At YawRate500 a count of 32767 gives about 250.
-        G = If(G > 32768, G - 65536, G)
+        G = If(G >= 32768, G - 65536, G)
         Select Case cDeploynote.GyroRange
 
             Case eMMA_GyroYawRates.YawRate500
