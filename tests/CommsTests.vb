@@ -36,4 +36,36 @@ Public Class CommsTests
                    Assert.Equal(New Byte() {0, 0, &H34, &H12}, ram)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ABaudRateChangeTheTagDoesNotAnswerLeavesTheNextCommandWorking()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   TagStandIn.Pause(True)
+                   Try
+                       Assert.True(cComms.SetSystemBaudRate(ClsComms.eCommsSpeed.HighSpeed))
+                   Finally
+                       TagStandIn.Pause(False)
+                   End Try
+                   Ui.WaitFor(Function() False, 1) ' the late answer arrives and is taken
+                   Dim ram() As Byte = Nothing
+                   Assert.False(cComms.WriteData("test", &H430, &H4321, mdGlobals.eWriteOptions.Write_Validate))
+                   Assert.False(cComms.GetSectorBlockBinary("", &H430, 2, 1, ClsComms.eMemLocation.RamAddress, ram))
+                   Assert.Equal(New Byte() {&H21, &H43}, ram)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ADelayStartedDuringADelayEndsBoth()
+        Ui.Run(Sub()
+                   Dim inner As New Timer With {.Interval = 20}
+                   AddHandler inner.Tick, Sub()
+                                              inner.Stop()
+                                              mdUtils.Delay(50)
+                                          End Sub
+                   inner.Start()
+                   mdUtils.Delay(300)
+                   inner.Dispose()
+               End Sub)
+    End Sub
 End Class

@@ -33,6 +33,7 @@ Public Class EngineeringTests
                    Host.ConnectNewTag()
                    Dim allocation As String = Path.Combine(Path.GetTempPath(), "allocation.csv")
                    File.WriteAllText(allocation, "A00123,P00001,01/01/2026,DST450" & vbCrLf)
+                   cLifeNote.TempOffset = 15 ' not one of the offsets offered, so none is picked
                    Dim form As New frmUpdateLifenote
                    form.Show()
                    Assert.Equal("Tag_Number_Allocation.csv", form.lblpath.Text)
@@ -49,6 +50,73 @@ Public Class EngineeringTests
                    Next
                    form.Close()
                    Assert.StartsWith("A00125,A00124,", File.ReadAllLines(allocation).Last())
+                   Assert.Equal(15, cLifeNote.TempOffset)
+               End Sub)
+    End Sub
+
+    ''' <summary>Runs the work with the host in engineering mode, held in memory only, as the engineering start does.</summary>
+    Private Shared Sub AsEngineer(ByVal work As Action)
+        mdGlobals.G_HostMode = mdGlobals.eHostVersion.EngineeringMode
+        Try
+            work()
+        Finally
+            mdGlobals.G_HostMode = mdGlobals.eHostVersion.UserMode
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnOpenedImageShowsAndExportsItsCalibrationTablesSigned()
+        Ui.Run(Sub()
+                   Dim state As String = Host.ConnectNewTag(Sub(image)
+                                                                 image(2304 + &H100000) = &HFE ' first temperature entry -2
+                                                                 image(2304 + &H100001) = &HFF
+                                                             End Sub)
+                   Deployment.DeployOneBlock()
+                   Dim bin As String = Path.Combine(Path.GetTempPath(), "image.bin")
+                   File.Copy(state, bin, True)
+                   mdUtils.OpenBinaryFile(bin)
+                   cCalTables.Show(28)
+                   Dim table As frmGenList = Application.OpenForms.OfType(Of frmGenList).Single(Function(f) "TEMPERATURE".Equals(f.Tag))
+                   Assert.Equal("-2", table.lvWindow.Items(0).SubItems(1).Text)
+                   Dim csv As String = Path.Combine(Path.GetTempPath(), "tables.csv")
+                   AsEngineer(Sub()
+                                  Using writer As New StreamWriter(csv)
+                                      cCalTables.CSV(writer)
+                                  End Using
+                              End Sub)
+                   Assert.Contains("Temperature Compensation Table" & Environment.NewLine & "-2 , ", File.ReadAllText(csv))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnEngineerOpensATagWithACorruptNoteAsVirgin()
+        Ui.Run(Sub()
+                   AsEngineer(Sub()
+                                  Answers.Reply("Open as virgin", "Yes")
+                                  Host.ConnectNewTag(Sub(image) image(2304 + &H10000) = 11) ' eleven blocks in the note
+                              End Sub)
+                   Assert.True(cDeploynote.VirginTag)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EngineeringViewsDecodeTheNotePageAndKeepTheirWindows()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   Deployment.DeployOneBlock()
+                   Answers.Type("256") ' the deployment notebook's page
+                   Answers.Reply("raw hexadecimal", "No")
+                   Host.Main().ViewExtPage()
+                   Assert.Contains(Application.OpenForms.OfType(Of frmGenList), Function(f) "DEPLOYNOTEVIEW".Equals(f.Tag))
+                   Assert.False(cComms.WriteData("", cIDBlock.DayLogPtrAddr, &H105, mdGlobals.eWriteOptions.Write_Validate))
+                   Assert.False(cComms.Connect(False))
+                   cRam.Show()
+                   Dim ram As frmGenList = Application.OpenForms.OfType(Of frmGenList).Last(Function(f) "RAM".Equals(f.Tag))
+                   Assert.Equal("105", ram.lvWindow.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "DayLog Pointer").SubItems(1).Text)
+                   cIDBlock.show()
+                   Dim shown As frmGenList = cIDBlock.frmIDShow
+                   cIDBlock.show()
+                   Assert.Same(shown, cIDBlock.frmIDShow)
                End Sub)
     End Sub
 End Class

@@ -146,6 +146,12 @@ Public Module TagStandIn
         Script("stop")
     End Sub
 
+    ''' <summary>Pauses (True) or resumes the stand-in, as a tag that stops answering and then answers again.</summary>
+    Public Sub Pause(ByVal paused As Boolean)
+        Dim pid As String = File.ReadAllText(Path.Combine(Root, "stubs", "build", "run", Path.GetFileName(Port), "tag.pid")).Trim()
+        Process.Start("kill", If(paused, "-STOP ", "-CONT ") & pid).WaitForExit()
+    End Sub
+
     Private Sub Script(ParamArray args() As String)
         Dim p As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(Root, "stubs", "tag.sh") & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False})
         p.WaitForExit()
@@ -184,6 +190,22 @@ Public Module Host
     Public Function ConnectNewTag() As String
         Main()
         Dim state As String = TagStandIn.Start()
+        Assert.False(cComms.Connect(False), "Connect failed: " & String.Join(" | ", Dialogs.Seen))
+        Return state
+    End Function
+
+    ''' <summary>
+    ''' Starts a fresh tag whose saved image (ID block at 0, life note at 2176, flash from 2304)
+    ''' the edit changes first, and connects to it; returns the stand-in's state file.
+    ''' </summary>
+    Public Function ConnectNewTag(ByVal edit As Action(Of Byte())) As String
+        Main()
+        Dim state As String = TagStandIn.Start()
+        TagStandIn.Stop()
+        Dim image() As Byte = File.ReadAllBytes(state)
+        edit(image)
+        File.WriteAllBytes(state, image)
+        TagStandIn.Start(state)
         Assert.False(cComms.Connect(False), "Connect failed: " & String.Join(" | ", Dialogs.Seen))
         Return state
     End Function

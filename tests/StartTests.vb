@@ -25,4 +25,16 @@ Public Class StartTests
                    Assert.Equal("Tag_Number_Allocation.csv", settings.TagIDPath)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheTitleAndTheVersionEachUnderItsName()
+        Ui.Run(Sub()
+                   Dim main As frmMDIMain = Host.Main()
+                   Ui.Invoke(main, "AboutToolStripMenuItem_Click", main, EventArgs.Empty)
+                   Dim about As frmAbout = Host.Forms.frmAbout
+                   Assert.DoesNotContain("Version", about.lblTitle.Text)
+                   Assert.StartsWith("Version ", about.lblVersion.Text)
+                   about.Close()
+               End Sub)
+    End Sub
 End Class

@@ -48,4 +48,46 @@ Public Class TagJobTests
     Public Sub SetClockAnsweredNoLeavesTheTagClock()
         Assert.InRange(SetClockAnswering("&No").TotalDays, 2.99, 3.01)
     End Sub
+
+    <Fact>
+    Public Sub ApplyWaitingOutSecond55EndsWhenTheTagStopsAnswering()
+        Ui.Run(Sub()
+                   Host.ConnectNewTag()
+                   Deployment.SetTagClock(DateTime.Today.AddHours(12).AddSeconds(56))
+                   mdGlobals.MBox_Check = True
+                   Dim clock As New frmClockSet("CLOCKSET")
+                   clock.Show()
+                   Assert.True(Ui.WaitFor(Function() clock.btnSetClock.Enabled))
+                   Assert.InRange(mdGlobals.InstantTagTime.Second, 55, 59)
+                   TagStandIn.Pause(True)
+                   Try
+                       clock.btnSetClock.PerformClick() ' waits for second 0; the failed read closes the form instead
+                   Finally
+                       TagStandIn.Pause(False)
+                       mdGlobals.MBox_Check = False
+                   End Try
+                   Assert.True(clock.IsDisposed)
+               End Sub)
+    End Sub
+End Class
+
+Public Class DisplayRuleTests
+    <Fact>
+    Public Sub ListsShowDashedAndDottedValuesAsText()
+        Ui.Run(Sub()
+                   Host.Main()
+                   Dim list As New frmGenList
+                   list.headers({"Date", "Version", "Value"})
+                   list.AddLine({"15-12-2026", "1.2.3", "-1.5"})
+                   Dim item As ListViewItem = list.lvWindow.Items(0)
+                   Assert.Equal({"15-12-2026", "1.2.3", "-1.5"}, item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
+                   list.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheMostNegativeAccelerometerCountIsNegative()
+        cDeploynote.GRange = mdGlobals.eMMA_Grange.G2_0
+        Assert.Equal(-2.0F, mdUtils.Accel16bit(2048))
+    End Sub
 End Class
