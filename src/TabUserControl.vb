@@ -1070,20 +1070,23 @@ Public Class TabUserControl
                 t1 = Now.AddMinutes(30)
             End If
             DTPickerStartTime.Value = t1
+            ' The start date follows the start time, so a start pushed past midnight lands on the
+            ' next day.
+            DTPickerStartDate.Value = t1
             DTPickerStartTime.CustomFormat = "HH':'mm"
             DTPickerStartTime.Format = DateTimePickerFormat.Custom
 
             ' stop time: start time + 1 hour
             t1 = DTPickerStartTime.Value
             t1 = t1.AddHours(1)
-            ' The air test runs for one hour on the start date, sampling every second.
+            ' The air test runs for one hour, sampling every second.
             DTPickerStopTime.Value = t1
 
             DTPickerStopTime.CustomFormat = "HH':'mm"
             DTPickerStopTime.Format = DateTimePickerFormat.Custom
 
-            ' same day for stop date
-            DTPickerStopDate.Value = DTPickerStartDate.Value
+            ' the stop date follows the stop time in the same way
+            DTPickerStopDate.Value = t1
 
             ' sampling rate: 1 s
             DTPickerSampleRate.CustomFormat = "HH':'mm':'ss"
