@@ -177,7 +177,7 @@ Public Class frmWizard
             .FileName = Nothing
             .Title = "Select a Saved Deployment"
 
-            If .ShowDialog() = DialogResult.Cancel Then Exit Sub
+            If .ShowDialog() = DialogResult.Cancel Then .Dispose() : Exit Sub
 
             FileName = .FileName
 
@@ -504,7 +504,7 @@ Public Class frmWizard
             .Filter = "Saved Tag Deployment dpl file (*.dpl)|*.dpl"
             .FileName = Nothing
             .Title = "Save a deployment"
-            If .ShowDialog() = DialogResult.Cancel Then Exit Sub
+            If .ShowDialog() = DialogResult.Cancel Then .Dispose() : Exit Sub
             WriteDPL(.FileName)
         End With
         cComms.NoTag_Setup = False
