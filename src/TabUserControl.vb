@@ -867,7 +867,6 @@ Public Class TabUserControl
 
     Private Sub Cal_Veri_Setup()
         Dim s As Integer
-        Dim ApSuperCap_DeviceId As Integer = 0
         Dim curTab As TabUserControl
 
         ' Resolutions below are set through this block's own control.

@@ -847,16 +847,12 @@ Public Class frmBlockSetup
                 Me.Left = (frmMDIMain.ClientRectangle.Width - Me.Width) / 2
             End If
 
-            If UBound(DataBlocks) = 0 Then
-                DataBlocks(0).Pointer = 0
-            Else
-                ' Pointers are cumulative: each block starts where the previous block's Size ends.
-                ' FastSize is not included in the pointers.
-                DataBlocks(0).Pointer = 0
-                For I = 1 To UBound(DataBlocks)
-                    DataBlocks(I).Pointer = DataBlocks(I - 1).Pointer + DataBlocks(I - 1).Size
-                Next
-            End If
+            ' Pointers are cumulative: the first block starts at 0 and each later block starts where
+            ' the previous block's Size ends. FastSize is not included in the pointers.
+            DataBlocks(0).Pointer = 0
+            For I = 1 To UBound(DataBlocks)
+                DataBlocks(I).Pointer = DataBlocks(I - 1).Pointer + DataBlocks(I - 1).Size
+            Next
             ' The fast log area begins after the last time-series block, offset by
             ' TimeSeriesOffset.
             HostFLogPtr = DataBlocks(UBound(DataBlocks)).Size + DataBlocks(UBound(DataBlocks)).Pointer + cIDBlock.TimeSeriesOffset

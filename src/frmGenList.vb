@@ -242,10 +242,6 @@ Public Class frmGenList
     End Sub
     Private Function IsNumber(ByVal n As String) As Boolean
         ' Only a single number, such as "-1.5", counts; "1-2" or "1.2.3" is shown as text.
-        Dim validlist As String = "-.0123456789"
-        For i As Integer = 0 To Len(n) - 1
-            If Not validlist.Contains(n(i)) Then Return False
-        Next i
         Return Double.TryParse(n, Globalization.NumberStyles.AllowLeadingSign Or Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, Nothing)
     End Function
 

@@ -901,28 +901,26 @@ Module mdDownload
                         Else
 
                             If (j.SensorName.Contains("Gee")) And cLifeNote.GeeX_Correction <> 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable = True Then
-                                If Not (cLifeNote.GeeX_Correction = 0) Then
-                                    'find if it is 
-                                    'x, y or z
-                                    'in any case the correction factor is explicit here
+                                'find if it is 
+                                'x, y or z
+                                'in any case the correction factor is explicit here
 
-                                    Select Case G_SensorInfo(j.sensortype).Name.ToString
-                                        Case Is = "Gee X"
-                                            ' The corrected value is EngValue + correction * tfv.
-                                            ' For example, 1.0 + 0.002 * 100 gives 1.2.
-                                            Vals = CSng(j.EngValues(i) + cLifeNote.GeeX_Correction * tfv)
-                                            temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
+                                Select Case G_SensorInfo(j.sensortype).Name.ToString
+                                    Case Is = "Gee X"
+                                        ' The corrected value is EngValue + correction * tfv.
+                                        ' For example, 1.0 + 0.002 * 100 gives 1.2.
+                                        Vals = CSng(j.EngValues(i) + cLifeNote.GeeX_Correction * tfv)
+                                        temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
                                   "," & Vals & ","
-                                        Case Is = "Gee Y"
-                                            Vals = CSng(j.EngValues(i) + cLifeNote.GeeY_Correction * tfv)
-                                            temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
-                                            "," & Vals & ","
-                                        Case Is = "Gee Z"
-                                            Vals = CSng(j.EngValues(i) + cLifeNote.GeeZ_Correction * tfv)
-                                            temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
-                                            "," & Vals & ","
-                                    End Select
-                                End If
+                                    Case Is = "Gee Y"
+                                        Vals = CSng(j.EngValues(i) + cLifeNote.GeeY_Correction * tfv)
+                                        temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
+                                        "," & Vals & ","
+                                    Case Is = "Gee Z"
+                                        Vals = CSng(j.EngValues(i) + cLifeNote.GeeZ_Correction * tfv)
+                                        temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
+                                        "," & Vals & ","
+                                End Select
                             Else
                                 If j.SensorName.Contains("Pre") Then
                                     ' tfv keeps the latest value of a sensor whose name contains
@@ -995,26 +993,24 @@ Module mdDownload
                 For Each j In s
                     If j.Enabled Then
                         If (j.SensorName.Contains("Gee")) And cLifeNote.GeeX_Correction <> 0 And cDeploynote.AccelCorrection = True And My.Settings.Accel_Correction_Enable = True Then
-                            If Not (cLifeNote.GeeX_Correction = 0) Then
-                                'find if it is 
-                                'x, y or z
-                                'in any case the correction factor is explicit here
+                            'find if it is 
+                            'x, y or z
+                            'in any case the correction factor is explicit here
 
-                                Select Case G_SensorInfo(j.sensortype).Name.ToString
-                                    Case Is = "Gee X"
-                                        Vals = CSng(j.EngValues(i) + cLifeNote.GeeX_Correction * tfv)
-                                        temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
+                            Select Case G_SensorInfo(j.sensortype).Name.ToString
+                                Case Is = "Gee X"
+                                    Vals = CSng(j.EngValues(i) + cLifeNote.GeeX_Correction * tfv)
+                                    temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
                                "," & Vals & ","
-                                    Case Is = "Gee Y"
-                                        Vals = CSng(j.EngValues(i) + cLifeNote.GeeY_Correction * tfv)
-                                        temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
-                                        "," & Vals & ","
-                                    Case Is = "Gee Z"
-                                        Vals = CSng(j.EngValues(i) + cLifeNote.GeeZ_Correction * tfv)
-                                        temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
-                                        "," & Vals & ","
-                                End Select
-                            End If
+                                Case Is = "Gee Y"
+                                    Vals = CSng(j.EngValues(i) + cLifeNote.GeeY_Correction * tfv)
+                                    temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
+                                    "," & Vals & ","
+                                Case Is = "Gee Z"
+                                    Vals = CSng(j.EngValues(i) + cLifeNote.GeeZ_Correction * tfv)
+                                    temp_result = temp_result & Format(j.EngValues(i), G_SensorInfo(j.sensortype).CSV_Format) &
+                                    "," & Vals & ","
+                            End Select
                         Else
                             If j.SensorName.Contains("Pre") Then
                                 tfv = j.EngValues(i)

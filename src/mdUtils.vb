@@ -8,8 +8,6 @@ Imports G5_Host.mdDownload
 
 Module mdUtils
 
-    Private WithEvents t As Timer
-
     Public Function FormExists(ByVal tag As String) As Boolean
         Dim frm As Form
 
@@ -137,7 +135,7 @@ Module mdUtils
         t = Nothing
     End Sub
 
-    Private Sub t_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles t.Tick
+    Private Sub t_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim t As Timer = CType(sender, Timer)
         t.Stop()
         t.Enabled = False
