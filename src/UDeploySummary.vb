@@ -45,7 +45,7 @@ Public Class UDeploySummary
             ' Only the tick is set here. An inactive sensor keeps the cross image set in the
             ' constructor.
             If SenActive Then
-                SensorPicPtr(SenIndex).Image = My.Resources.ApplicationResources.tick
+                SensorPicPtr(LlbIndex - 1).Image = My.Resources.ApplicationResources.tick
             End If
 
             ' LlbIndex is 1-based, so slot 1 maps to lblSen1 and PicActiveSen1.
