@@ -287,7 +287,7 @@ Public Class frmWizard
             ' This puts back the colons that WriteDPL turned into "_".
             DPL_Array(9, 1) = Replace(DPL_Array(9, 1), "_", ":", 1, -1)
             frmMissionParameters.DTPickerReleaseTime.Value = CDate("#" & DPL_Array(9, 1) & "#")
-            frmMissionParameters.DTRealeaseDate.Value = CDate(DPL_Array(9, 1))
+            frmMissionParameters.DTReleaseDate.Value = CDate(DPL_Array(9, 1))
             ' Showing and hiding the default instance creates it before its tab pages are filled
             ' below.
             frmBlockSetup.Show()

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class ListView
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ListView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'add columnheads
         ListView1.View = View.Details ' report mode
         ListView1.GridLines = True ' show lines in cells 

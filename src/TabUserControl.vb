@@ -29,25 +29,25 @@ Public Class TabUserControl
     Private scrollval As Integer
 
     Private p As New MyProgressBar
-    Private pActiversensors As Integer
+    Private pActiveSensors As Integer
 
     ''' <summary>
     ''' Stores if user wants the expanded list
     ''' </summary>
     ''' <remarks></remarks>
-    Shared pExapndedListEnabled As Boolean = False
-    Property ExapndedListEnabled() As Boolean
+    Shared pExpandedListEnabled As Boolean = False
+    Property ExpandedListEnabled() As Boolean
         Get
-            Return pExapndedListEnabled
+            Return pExpandedListEnabled
         End Get
         Set(ByVal value As Boolean)
-            pExapndedListEnabled = value
+            pExpandedListEnabled = value
         End Set
     End Property
 
     ReadOnly Property Active_Sensors() As Integer
         Get
-            Return pActiversensors
+            Return pActiveSensors
         End Get
     End Property
 
@@ -258,10 +258,10 @@ Public Class TabUserControl
 
         SetSensorSuite(7)
 
-        ' pExapndedListEnabled is Shared, so this resets the option for every TabUserControl
+        ' pExpandedListEnabled is Shared, so this resets the option for every TabUserControl
         ' instance, not just this one.
-        ExapndedListEnabled = False
-        ChkBox_ExpandedList.Checked = ExapndedListEnabled
+        ExpandedListEnabled = False
+        ChkBox_ExpandedList.Checked = ExpandedListEnabled
         ' Each radio button and checkbox gets its 0-based list index as Tag, and the change
         ' handlers use it to index the parallel lists. All lists must therefore stay in sensor 1
         ' to 8 order, with one entry per sensor.
@@ -294,7 +294,7 @@ Public Class TabUserControl
     ''' <remarks> It would be more neat to make first the SetSensorSuite function and then call the new TabUserControl</remarks>
     Sub SetSensorSuite(ByVal x As Integer)
         ' x is the last sensor index included, so 7 covers all eight sensors. Call this once per
-        ' control: the group box list and pActiversensors are added to and never reset.
+        ' control: the group box list and pActiveSensors are added to and never reset.
         Dim n As Integer
         Dim w As Integer
         Dim s(10, 1) As String
@@ -346,7 +346,7 @@ Public Class TabUserControl
         For n = 0 To SensorGroupboxPtr.Count - 1
             If SensorGroupboxPtr.Item(n).Enabled Then
                 SensorGroupboxPtr.Item(n).Left = w
-                pActiversensors += 1
+                pActiveSensors += 1
                 w = SensorGroupboxPtr.Item(n).Right + 10
             End If
 
@@ -853,11 +853,11 @@ Public Class TabUserControl
         ' Clearing the option also closes any open "EXPANDED LIST" window, looked up by the parent
         ' form's Tag. That lookup needs a parent form with a Tag.
         If ChkBox_ExpandedList.Checked Then
-            ExapndedListEnabled = True
+            ExpandedListEnabled = True
           
         Else
 
-            ExapndedListEnabled = False
+            ExpandedListEnabled = False
             IfFormExistsClose(Me.ParentForm.Tag.ToString, "EXPANDED LIST")
 
 

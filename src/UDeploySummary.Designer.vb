@@ -73,7 +73,7 @@ Partial Class UDeploySummary
         Me.Label8 = New System.Windows.Forms.Label
         Me.lblfastRateType = New System.Windows.Forms.Label
         Me.lblfastRate = New System.Windows.Forms.Label
-        Me.ToolTip_blDivedataLogging = New System.Windows.Forms.ToolTip(Me.components)
+        Me.ToolTip_lblDivedataLogging = New System.Windows.Forms.ToolTip(Me.components)
         Me.ToolTip_lblDiveTerminationDetail = New System.Windows.Forms.ToolTip(Me.components)
         Me.ToolTip_lblGrange = New System.Windows.Forms.ToolTip(Me.components)
         Me.ToolTip_lblWetDryLogging = New System.Windows.Forms.ToolTip(Me.components)
@@ -729,7 +729,7 @@ Partial Class UDeploySummary
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents lblGrange As System.Windows.Forms.Label
     Friend WithEvents lblDiveTerminationDetail As System.Windows.Forms.Label
-    Friend WithEvents ToolTip_blDivedataLogging As System.Windows.Forms.ToolTip
+    Friend WithEvents ToolTip_lblDivedataLogging As System.Windows.Forms.ToolTip
     Friend WithEvents ToolTip_lblDiveTerminationDetail As System.Windows.Forms.ToolTip
     Friend WithEvents ToolTip_lblGrange As System.Windows.Forms.ToolTip
     Friend WithEvents lblWetDryLogging As System.Windows.Forms.Label

@@ -6,7 +6,7 @@ Public Class UDeploySummary
 
         ' Add any initialization after the InitializeComponent() call.
         SensorLblPtr.Add(lblSen1)
-        ' The list order must follow the lblSenN numbering, because SetSenor reaches each label by
+        ' The list order must follow the lblSenN numbering, because SetSensor reaches each label by
         ' its index.
         SensorLblPtr.Add(lblSen2)
         SensorLblPtr.Add(lblSen3)
@@ -30,7 +30,7 @@ Public Class UDeploySummary
     End Sub
 
     ''' <summary>
-    ''' This overload leaves both lists empty, so SetSenor has no labels or pictures to index on an
+    ''' This overload leaves both lists empty, so SetSensor has no labels or pictures to index on an
     ''' instance built this way.
     ''' </summary>
     Public Sub New(ByVal x As Int16)
@@ -40,21 +40,21 @@ Public Class UDeploySummary
 
     End Sub
     'This funciton "Sets's the b/w tick or X images which indicates whether a sensor is active or not.
-    Public Function SetSenor(ByVal LlbIndex As Integer, ByVal SenIndex As Integer, ByVal SenActive As Boolean) As Boolean
+    Public Function SetSensor(ByVal LblIndex As Integer, ByVal SenIndex As Integer, ByVal SenActive As Boolean) As Boolean
         If cLifeNote.SensorEnabled(SenIndex) Then
             ' Only the tick is set here. An inactive sensor keeps the cross image set in the
             ' constructor.
             If SenActive Then
-                SensorPicPtr(LlbIndex - 1).Image = My.Resources.ApplicationResources.tick
+                SensorPicPtr(LblIndex - 1).Image = My.Resources.ApplicationResources.tick
             End If
 
-            ' LlbIndex is 1-based, so slot 1 maps to lblSen1 and PicActiveSen1.
-            SensorLblPtr(LlbIndex - 1).Text = cLifeNote.SensorName(SenIndex)
-            SensorLblPtr(LlbIndex - 1).Visible = True
-            SensorPicPtr(LlbIndex - 1).Visible = True
+            ' LblIndex is 1-based, so slot 1 maps to lblSen1 and PicActiveSen1.
+            SensorLblPtr(LblIndex - 1).Text = cLifeNote.SensorName(SenIndex)
+            SensorLblPtr(LblIndex - 1).Visible = True
+            SensorPicPtr(LblIndex - 1).Visible = True
         Else
-            SensorLblPtr(LlbIndex - 1).Visible = False
-            SensorPicPtr(LlbIndex - 1).Visible = False
+            SensorLblPtr(LblIndex - 1).Visible = False
+            SensorPicPtr(LblIndex - 1).Visible = False
         End If
     End Function
     Dim SensorLblPtr As New List(Of Label)
@@ -74,16 +74,16 @@ Public Class UDeploySummary
                 lblDivedataLogging.Text = "Dive data logging is inhibited" & vbNewLine
                 lblDivedataLogging.Font = New Font("Arial", 9, FontStyle.Bold)
                 lblDivedataLogging.ForeColor = Color.Red
-                ToolTip_blDivedataLogging.SetToolTip(lblDivedataLogging, "WARNING! - No dive data will not be logged during this deployment.")
+                ToolTip_lblDivedataLogging.SetToolTip(lblDivedataLogging, "WARNING! - No dive data will not be logged during this deployment.")
             Else
                 lblDivedataLogging.Text = "Dive data logging is active" & vbNewLine
                 lblDivedataLogging.Font = New Font("Arial", 9, FontStyle.Bold)
                 lblDivedataLogging.ForeColor = Color.Black
-                ToolTip_blDivedataLogging.SetToolTip(lblDivedataLogging, "Dive data will be logged during this deployment.")
+                ToolTip_lblDivedataLogging.SetToolTip(lblDivedataLogging, "Dive data will be logged during this deployment.")
             End If
         Else
             lblDivedataLogging.Text = "Dive logging - N/A"
-            ToolTip_blDivedataLogging.SetToolTip(lblDivedataLogging, "This tag is not capable of logging dive data.")
+            ToolTip_lblDivedataLogging.SetToolTip(lblDivedataLogging, "This tag is not capable of logging dive data.")
         End If
         '
         ' ********************************************************************************************************************************

@@ -18,14 +18,14 @@ Public Class ClsComms
 
 	Public Enum CommsType As Integer
 		SendingData
-		RetreivingData
+		RetrievingData
 	End Enum
 
 	' Enums to describe errors 
 	Public Enum CommsResponse As Integer
 		CommsOK
 		CommandNotKnown
-		DataRecievedError
+		DataReceivedError
 		DataTransmissionError
 		CommsTimeOut
 	End Enum
@@ -238,7 +238,7 @@ Public Class ClsComms
 			pRead_Size = 1
 			Dim B As Byte, Err As Integer
 			' Check if the tag is busy before readind
-			Err = SendcmdBinary(eTagCommands.GETSECTOR, cIDBlock.LazyEraseStateAddr, 1, eMemLocation.Internal, CommsType.RetreivingData)
+			Err = SendcmdBinary(eTagCommands.GETSECTOR, cIDBlock.LazyEraseStateAddr, 1, eMemLocation.Internal, CommsType.RetrievingData)
 			If Err <> 0 Then
 				MessageBox.Show("Error reading tag busy state, Please re-try", "Connection Issue", MessageBoxButtons.OK, MessageBoxIcon.Information)
 				frmMDIMain.MDIStatus.Text = Nothing
@@ -430,7 +430,7 @@ Public Class ClsComms
 			CommsTimer.Interval = COMM_TIME_OUT
 			CommsTimer.Enabled = True
 
-			If CommType = CommsType.RetreivingData Then
+			If CommType = CommsType.RetrievingData Then
 				' Echoed header, command echo, data and checksum. Example: 8-byte header and 256
 				' data bytes give 1 + 8 + 256 + 1 = 266 bytes.
 				.ReceivedBytesThreshold = 1 + pCommsType + SizeOrData + CHECKSUMSIZE
@@ -521,7 +521,7 @@ Public Class ClsComms
 	''' data and its XOR checksum. Nothing is read until the threshold set by the sender has been
 	''' reached.
 	''' </summary>
-	Private Sub Scomm_DataReceived1(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles Scomm.DataReceived
+	Private Sub Scomm_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles Scomm.DataReceived
 		Static i As Byte
 		On Error GoTo L0
 
@@ -548,7 +548,7 @@ Public Class ClsComms
 						If cComms.ValidateCheckSum(G_binarybuffer) = False Then
 							Array.Resize(G_binarybuffer, pRead_Size)
 						Else
-							commfault = CommsResponse.DataRecievedError
+							commfault = CommsResponse.DataReceivedError
 						End If
 					Else
 						commfault = CommsResponse.CommandNotKnown
@@ -627,7 +627,7 @@ L0:
 				frmMDIMain.MDIStatus.Text = comment & "Block " & Str(m + 1) & " of" & Str(pagecount) & " ( Attempt " & G_Tries + 1 & " of " & COMMS_TRIES_LIMIT & " )"
 			End If
 
-			If cComms.SendcmdBinary(eTagCommands.GETSECTOR, Addr, Size, location, CommsType.RetreivingData) <> CommsResponse.CommsOK Then
+			If cComms.SendcmdBinary(eTagCommands.GETSECTOR, Addr, Size, location, CommsType.RetrievingData) <> CommsResponse.CommsOK Then
 				' Reattempt the Block
 				G_Tries = G_Tries + 1
 				If G_Tries >= COMMS_TRIES_LIMIT Then
@@ -885,7 +885,7 @@ L0:
 		Next m
 
 		' Back to low speed before the calibration tables are read.
-		If Me.SystemBaudeRate = eCommsSpeed.HighSpeed Then
+		If Me.SystemBaudRate = eCommsSpeed.HighSpeed Then
 			If Me.SetSystemBaudRate(eCommsSpeed.LowSpeed) Then
 				MessageBox.Show("Problem creating binary image, please remove and replace tag")
 				' abort creation of binary file
@@ -912,8 +912,8 @@ L0:
 
 	End Function
 
-	Public Function NumberOfPortsAvaialable() As Integer
-		NumberOfPortsAvaialable = SerialPorts.Length
+	Public Function NumberOfPortsAvailable() As Integer
+		NumberOfPortsAvailable = SerialPorts.Length
 	End Function
 
 	''' <summary>
@@ -959,7 +959,7 @@ L0:
 		Return False
 	End Function
 
-	Public ReadOnly Property SystemBaudeRate() As eCommsSpeed
+	Public ReadOnly Property SystemBaudRate() As eCommsSpeed
 		Get
 			Return pSystemBaudRate
 		End Get

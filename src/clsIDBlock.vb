@@ -12,7 +12,7 @@ Public Class clsIDBlock
         PreEraseRequired
     End Enum
     ''' <summary>
-    ''' One memory layout in the table built by MemConfigParamters. Fields that an entry does not
+    ''' One memory layout in the table built by MemConfigParameters. Fields that an entry does not
     ''' assign stay 0, and UpdateMemoryConfiguration then clears the matching flag bits.
     ''' </summary>
     Private Structure MemoryDetails
@@ -298,7 +298,7 @@ Public Class clsIDBlock
             cComms.G_Tries = 0
             While True
                 frmMDIMain.MDIStatus.Text = "Reading ID Block information from Tag. ( Attempt " & cComms.G_Tries + 1 & " of " & 5 & " )"
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.GETID, 0, ID_BYTES, ClsComms.eMemLocation.Internal, ClsComms.CommsType.RetreivingData) = ClsComms.CommsResponse.CommsOK Then
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.GETID, 0, ID_BYTES, ClsComms.eMemLocation.Internal, ClsComms.CommsType.RetrievingData) = ClsComms.CommsResponse.CommsOK Then
                     Exit While
                 End If
                 ' After each failed attempt the link is recalibrated at 115200 baud and the tag is
@@ -678,7 +678,7 @@ Public Class clsIDBlock
         End Get
     End Property
 
-    Public ReadOnly Property PresureSensorType() As ePressureSensorType
+    Public ReadOnly Property PressureSensorType() As ePressureSensorType
         Get
             Return (pPressureSensortype)
         End Get
@@ -802,7 +802,7 @@ Public Class clsIDBlock
     ''' UpdateMemoryConfiguration. MemSize is in Mbytes: MemSize × 4096 pages × 256 bytes = MemSize
     ''' × 1048576. A MemSize of 0 keeps each entry's default page count.
     ''' </summary>
-    Public Function MemConfigParamters(Optional ByVal MemSize As Int32 = 0) As Boolean
+    Public Function MemConfigParameters(Optional ByVal MemSize As Int32 = 0) As Boolean
         Dim Bytes As Long
         With pMemory(1)
             .Description = "M45PE16 as 1 Mbyte "
@@ -962,7 +962,7 @@ Public Class clsIDBlock
     End Function
     ''' <summary>
     ''' Patches the current block with layout Memindex, writes it to the tag, and reads it back.
-    ''' Returns True on failure. Memindex must be 1-10 after MemConfigParamters has run. All bytes
+    ''' Returns True on failure. Memindex must be 1-10 after MemConfigParameters has run. All bytes
     ''' not patched here are sent back unchanged.
     ''' </summary>
     Public Function UpdateMemoryConfiguration(ByVal Memindex As Integer) As Boolean

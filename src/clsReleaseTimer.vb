@@ -140,7 +140,7 @@ Public Class clsReleaseTimer
         End Get
     End Property
 
-    ReadOnly Property ConnetcedReleaseDate() As Date
+    ReadOnly Property ConnectedReleaseDate() As Date
         Get
             Return pConnectedReleaseDate
         End Get

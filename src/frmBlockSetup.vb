@@ -145,7 +145,7 @@ Public Class frmBlockSetup
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
-        CType(BlocksTabControl.TabPages(0).Controls.Item(0), TabUserControl).ExapndedListEnabled = True
+        CType(BlocksTabControl.TabPages(0).Controls.Item(0), TabUserControl).ExpandedListEnabled = True
         'Tidy up on the way out
         CancelDeployment(Me.Tag)
         Me.Close()
@@ -839,7 +839,7 @@ Public Class frmBlockSetup
                 Return True
             End If
 
-            If pTab.ExapndedListEnabled Then
+            If pTab.ExpandedListEnabled Then
                 ShowMissionBlocks()
                 Call Normal()
             Else : IfFormExistsClose(Me.Tag.ToString, "EXPANDED LIST")

@@ -12,7 +12,7 @@ Public Class frmCommports
     ''' The Close button is the only exit. A selection is saved and the comms are reinitialised.
     ''' With no selection, commPort is emptied and the connect controls are disabled.
     ''' </summary>
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_close.Click
+    Private Sub btn_close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_close.Click
         If ComportsCombo.SelectedIndex >= 0 Then
             commPort = ComportsCombo.Items.Item(ComportsCombo.SelectedIndex).ToString
             My.Settings.CommPort = commPort

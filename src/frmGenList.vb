@@ -28,7 +28,7 @@ Public Class frmGenList
         pMyBottom = Me.Top + Me.Height
     End Sub
 
-    Private Sub frmList_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmGenList_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         With lvWindow
             ' BORDER is 0, so the list fills the whole client area.
             .Width = Me.ClientSize.Width - BORDER
@@ -182,7 +182,7 @@ Public Class frmGenList
         Next
     End Sub
 
-    Private Sub lvWindow_MouseUp1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvWindow.MouseUp
+    Private Sub lvWindow_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvWindow.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If lvWindow.SelectedItems.Count = 0 Then Exit Sub
             ' handle depending on what is being displayed
@@ -211,7 +211,7 @@ Public Class frmGenList
                             Else
                                 msgString += "Lazy Erase not needed" & vbCrLf
                             End If
-                            If cIDBlock.PresureSensorType = 0 Then
+                            If cIDBlock.PressureSensorType = 0 Then
                                 msgString += "Analogue Pressure Sensor" & vbCrLf
                             Else
                                 msgString += "Digital Pressure Sensor" & vbCrLf

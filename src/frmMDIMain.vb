@@ -226,7 +226,7 @@ Public Class frmMDIMain
         l = Me.Left
     End Sub
 
-    Private Sub ExitToolsStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -286,7 +286,7 @@ Public Class frmMDIMain
         ' while the link is set up. The second call runs on both paths.
         Form_Disable(False)
 
-        If cComms.NumberOfPortsAvaialable <> 0 Then
+        If cComms.NumberOfPortsAvailable <> 0 Then
             cComms.Connect(False)
         Else
             MsgBox("No Serial ports avaialable for communication with Tags", MsgBoxStyle.OkOnly)
@@ -624,7 +624,7 @@ Public Class frmMDIMain
         End Try
     End Sub
 
-    Private Sub DeployTagToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles DeployTagToolStripMenuItem.Click
+    Private Sub DeployTagToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeployTagToolStripMenuItem.Click
         DeployTag()
     End Sub
     Private Sub ListViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -28,7 +28,7 @@ Partial Class frmMissionParameters
         Me.ProgressStepPanel = New System.Windows.Forms.Panel
         Me.grpReleaseTimer = New System.Windows.Forms.GroupBox
         Me.DTPickerReleaseTime = New System.Windows.Forms.DateTimePicker
-        Me.DTRealeaseDate = New System.Windows.Forms.DateTimePicker
+        Me.DTReleaseDate = New System.Windows.Forms.DateTimePicker
         Me.btnResetRelease = New System.Windows.Forms.Button
         Me.Label1 = New System.Windows.Forms.Label
         Me.lblTitle = New System.Windows.Forms.Label
@@ -112,7 +112,7 @@ Partial Class frmMissionParameters
         'grpReleaseTimer
         '
         Me.grpReleaseTimer.Controls.Add(Me.DTPickerReleaseTime)
-        Me.grpReleaseTimer.Controls.Add(Me.DTRealeaseDate)
+        Me.grpReleaseTimer.Controls.Add(Me.DTReleaseDate)
         Me.grpReleaseTimer.Controls.Add(Me.btnResetRelease)
         Me.grpReleaseTimer.Controls.Add(Me.Label1)
         Me.grpReleaseTimer.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -133,14 +133,14 @@ Partial Class frmMissionParameters
         Me.DTPickerReleaseTime.Size = New System.Drawing.Size(90, 20)
         Me.DTPickerReleaseTime.TabIndex = 28
         '
-        'DTRealeaseDate
+        'DTReleaseDate
         '
-        Me.DTRealeaseDate.Location = New System.Drawing.Point(158, 19)
-        Me.DTRealeaseDate.MinDate = New Date(2016, 1, 25, 0, 0, 0, 0)
-        Me.DTRealeaseDate.Name = "DTRealeaseDate"
-        Me.DTRealeaseDate.Size = New System.Drawing.Size(195, 20)
-        Me.DTRealeaseDate.TabIndex = 27
-        Me.DTRealeaseDate.Value = New Date(2016, 11, 11, 0, 0, 0, 0)
+        Me.DTReleaseDate.Location = New System.Drawing.Point(158, 19)
+        Me.DTReleaseDate.MinDate = New Date(2016, 1, 25, 0, 0, 0, 0)
+        Me.DTReleaseDate.Name = "DTReleaseDate"
+        Me.DTReleaseDate.Size = New System.Drawing.Size(195, 20)
+        Me.DTReleaseDate.TabIndex = 27
+        Me.DTReleaseDate.Value = New Date(2016, 11, 11, 0, 0, 0, 0)
         '
         'btnResetRelease
         '
@@ -557,7 +557,7 @@ Partial Class frmMissionParameters
     Friend WithEvents grpReleaseTimer As System.Windows.Forms.GroupBox
     Friend WithEvents btnResetRelease As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents DTRealeaseDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DTReleaseDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents DTPickerReleaseTime As System.Windows.Forms.DateTimePicker
     Friend WithEvents DiveLoggingToolTip As System.Windows.Forms.ToolTip
     Friend WithEvents lblGyroRange As System.Windows.Forms.Label

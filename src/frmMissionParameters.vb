@@ -71,12 +71,12 @@ Public Class frmMissionParameters
 
         If cIDBlock.IntegratedPopoff = True Then      ' Check for the presence of the pop off timer
             grpReleaseTimer.Enabled = True
-            DTRealeaseDate.MinDate = Now.Date
+            DTReleaseDate.MinDate = Now.Date
             ' The picker cannot go past 32768 hours from now. Reset uses the same limit.
-            DTRealeaseDate.MaxDate = DateAdd(DateInterval.Hour, 32768, Now)
+            DTReleaseDate.MaxDate = DateAdd(DateInterval.Hour, 32768, Now)
             ReleaseDateAndTime = DateAdd(DateInterval.Hour, cReleaseTimer.HoursToGo, Now)
             TrimTime(ReleaseDateAndTime)
-            DTRealeaseDate.Value = ReleaseDateAndTime
+            DTReleaseDate.Value = ReleaseDateAndTime
 
             DTPickerReleaseTime.CustomFormat = "HH':'mm"
             DTPickerReleaseTime.Format = DateTimePickerFormat.Custom
@@ -173,7 +173,7 @@ Public Class frmMissionParameters
         udTerminationPercent.ForeColor = Color.White
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(sender As System.Object, e As System.EventArgs) Handles udTerminationPercent.ValueChanged
+    Private Sub udTerminationPercent_ValueChanged(sender As System.Object, e As System.EventArgs) Handles udTerminationPercent.ValueChanged
         pTermPercent = CInt(udTerminationPercent.Value)
         ' Half percents are converted to metres. For example, a value of 3 on a 20 bar tag gives
         ' 3/200 × 20 × 10 = 3 metres, shown as 1.5%.
@@ -254,7 +254,7 @@ Public Class frmMissionParameters
 
         End If
         If cIDBlock.IntegratedPopoff = True Then
-            ReleaseDateAndTime = DTRealeaseDate.Value
+            ReleaseDateAndTime = DTReleaseDate.Value
             ' Only the hour is stored, because the time picker is held to whole hours.
             ReleaseTime = DTPickerReleaseTime.Value.Hour
         End If
@@ -294,7 +294,7 @@ Public Class frmMissionParameters
 
 
     Private Sub dtpReleaseDate_ValueChanged(sender As System.Object, e As System.EventArgs)
-        ReleaseDateAndTime = DTRealeaseDate.Value
+        ReleaseDateAndTime = DTReleaseDate.Value
         TrimTime(ReleaseDateAndTime)
     End Sub
 
@@ -303,8 +303,8 @@ Public Class frmMissionParameters
         ReleaseDateAndTime = DateAdd(DateInterval.Hour, 32768, Now)
         TrimTime(ReleaseDateAndTime)
         ' The limit moves on with the clock, as the reset value does.
-        DTRealeaseDate.MaxDate = DateAdd(DateInterval.Hour, 32768, Now)
-        DTRealeaseDate.Value = ReleaseDateAndTime
+        DTReleaseDate.MaxDate = DateAdd(DateInterval.Hour, 32768, Now)
+        DTReleaseDate.Value = ReleaseDateAndTime
         If cReleaseTimer.SetPopOffTimer Then
             WarningMessage("Pop-Off timer not reset")
         End If
@@ -336,19 +336,19 @@ Public Class frmMissionParameters
         End If
     End Sub
 
-    Private Sub DTRealeaseDate_ValueChanged(sender As System.Object, e As System.EventArgs) Handles DTRealeaseDate.ValueChanged
+    Private Sub DTReleaseDate_ValueChanged(sender As System.Object, e As System.EventArgs) Handles DTReleaseDate.ValueChanged
         Dim dt As DateTime = Now
         Dim DaysFromNow As Integer
 
-        ReleaseDateAndTime = DTRealeaseDate.Value
+        ReleaseDateAndTime = DTReleaseDate.Value
 
 
-        DaysFromNow = DateDiff(DateInterval.Day, Now, DTRealeaseDate.Value.Date)
+        DaysFromNow = DateDiff(DateInterval.Day, Now, DTReleaseDate.Value.Date)
 
         ' A date that DateDiff puts less than one day ahead is replaced with this time tomorrow.
         If DaysFromNow < 1 Then
             dt = dt.AddDays(1)
-            DTRealeaseDate.Value = dt
+            DTReleaseDate.Value = dt
         End If
 
 

@@ -31,7 +31,7 @@ Partial Class FrmNoTagdeployment
         Me.GroupBoxFastLog = New System.Windows.Forms.GroupBox
         Me.chkboxFastlog = New System.Windows.Forms.CheckBox
         Me.Label1 = New System.Windows.Forms.Label
-        Me.btnAppply = New System.Windows.Forms.Button
+        Me.btnApply = New System.Windows.Forms.Button
         Me.btncancel = New System.Windows.Forms.Button
         Me.TagTypeGroupBox.SuspendLayout()
         Me.MemoryGroupBox.SuspendLayout()
@@ -133,15 +133,15 @@ Partial Class FrmNoTagdeployment
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Please choose if your tag would " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "have fast log capability"
         '
-        'btnAppply
+        'btnApply
         '
-        Me.btnAppply.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnAppply.Location = New System.Drawing.Point(24, 306)
-        Me.btnAppply.Name = "btnAppply"
-        Me.btnAppply.Size = New System.Drawing.Size(77, 25)
-        Me.btnAppply.TabIndex = 3
-        Me.btnAppply.Text = "Apply"
-        Me.btnAppply.UseVisualStyleBackColor = True
+        Me.btnApply.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnApply.Location = New System.Drawing.Point(24, 306)
+        Me.btnApply.Name = "btnApply"
+        Me.btnApply.Size = New System.Drawing.Size(77, 25)
+        Me.btnApply.TabIndex = 3
+        Me.btnApply.Text = "Apply"
+        Me.btnApply.UseVisualStyleBackColor = True
         '
         'btncancel
         '
@@ -163,7 +163,7 @@ Partial Class FrmNoTagdeployment
         Me.ClientSize = New System.Drawing.Size(281, 362)
         Me.ControlBox = False
         Me.Controls.Add(Me.btncancel)
-        Me.Controls.Add(Me.btnAppply)
+        Me.Controls.Add(Me.btnApply)
         Me.Controls.Add(Me.GroupBoxFastLog)
         Me.Controls.Add(Me.MemoryGroupBox)
         Me.Controls.Add(Me.TagTypeGroupBox)
@@ -189,6 +189,6 @@ Partial Class FrmNoTagdeployment
     Friend WithEvents GroupBoxFastLog As System.Windows.Forms.GroupBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents chkboxFastlog As System.Windows.Forms.CheckBox
-    Friend WithEvents btnAppply As System.Windows.Forms.Button
+    Friend WithEvents btnApply As System.Windows.Forms.Button
     Friend WithEvents btncancel As System.Windows.Forms.Button
 End Class

@@ -82,10 +82,10 @@ Public Class FrmNoTagdeployment
 
 
     '------------------------------------------------------------------------------
-    '   Name:   btnAppply_Click
+    '   Name:   btnApply_Click
     '******************************************************************************
 
-    Private Sub btnAppply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAppply.Click
+    Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
 
         ' Nothing is stored and the dialog stays open until both a model and a size are selected.
         If Not (TagTypeComboBox.SelectedIndex = -1 Or MemoryComboBox.SelectedIndex = -1) Then

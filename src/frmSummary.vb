@@ -47,7 +47,7 @@ Public Class frmSummary
             AddLine("Firmware version", Format(cIDBlock.FirmwareVersionNo, "0.00"))
             AddLine("Tag clock", cRam.TagDateTime.ToString)
             AddLine("Logging mode", cLifeNote.GetTagMode)
-            If cIDBlock.IntegratedPopoff Then AddLine("Pop-off release date", cReleaseTimer.ConnetcedReleaseDate.ToString)
+            If cIDBlock.IntegratedPopoff Then AddLine("Pop-off release date", cReleaseTimer.ConnectedReleaseDate.ToString)
         Else
             AddLine("Tag", "No tag connected")
         End If
@@ -90,7 +90,7 @@ Public Class frmSummary
         DeployTab.GroupBoxSensors.Text = "Sensors (" & IIf(Block.Resolution = 0, "Special", Block.Resolution & " bits") & ")"
 
         For SensorCnt As Integer = 0 To cIDBlock.NoOfSensors - 1
-            DeployTab.SetSenor(SensorCnt + 1, SensorCnt, CBool(Block.Sensors And CByte(2 ^ SensorCnt)))
+            DeployTab.SetSensor(SensorCnt + 1, SensorCnt, CBool(Block.Sensors And CByte(2 ^ SensorCnt)))
         Next
     End Sub
 End Class

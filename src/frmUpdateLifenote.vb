@@ -3,7 +3,7 @@ Public Class frmUpdateLifenote
     Dim Fn As String
     Dim TAGIDS() As String
     Dim SplitData() As String
-    Dim Incomming As String
+    Dim Incoming As String
     Dim NewTagID As String
     Dim OldTagID As String
     Dim FileEntry As String
@@ -117,7 +117,7 @@ Public Class frmUpdateLifenote
         End If
     End Sub
 
-    Private Sub Label4_Click(sender As System.Object, e As System.EventArgs) Handles lblpath.Click
+    Private Sub lblpath_Click(sender As System.Object, e As System.EventArgs) Handles lblpath.Click
         Dim OFD As New OpenFileDialog
         Dim fname As String
         With OFD
@@ -139,15 +139,15 @@ Public Class frmUpdateLifenote
     End Sub
 
 
-    Private Sub Label3_Click(sender As System.Object, e As System.EventArgs) Handles lblNewID.Click
+    Private Sub lblNewID_Click(sender As System.Object, e As System.EventArgs) Handles lblNewID.Click
         lblNewID.Text = GetNewTagID()
     End Sub
     Public Function GetNewTagID() As String
         Dim SplitData() As String
         Using SR As New IO.StreamReader(Tag_Number_Allocation_LOCATION)
             Do
-                Incomming = SR.ReadLine
-                SplitData = Split(Incomming, ",")
+                Incoming = SR.ReadLine
+                SplitData = Split(Incoming, ",")
             Loop Until SR.EndOfStream = True
         End Using
         ' Only the first field of the last line read counts, so the file's final line must hold

@@ -228,9 +228,9 @@ Public Class frmdeploy
         ' SensorNo is the 1-based display position, and SensorCnt is the 0-based bit in Sensors.
         For SensorCnt = 0 To cIDBlock.NoOfSensors - 1
             If (ExamineBit(deployblocks(BlockNo).Sensors, SensorCnt)) Then
-                DirectCast(SummaryTabControl.TabPages(BlockNo).Controls(0), UDeploySummary).SetSenor(SensorNo, SensorCnt, True)
+                DirectCast(SummaryTabControl.TabPages(BlockNo).Controls(0), UDeploySummary).SetSensor(SensorNo, SensorCnt, True)
             Else
-                DirectCast(SummaryTabControl.TabPages(BlockNo).Controls(0), UDeploySummary).SetSenor(SensorNo, SensorCnt, False)
+                DirectCast(SummaryTabControl.TabPages(BlockNo).Controls(0), UDeploySummary).SetSensor(SensorNo, SensorCnt, False)
             End If
             SensorNo += 1
         Next

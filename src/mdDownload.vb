@@ -293,7 +293,7 @@ Module mdDownload
 
                     ' The baud rate is set back before the calibration tables are read, so they
                     ' are always fetched at the low rate.
-                    If cComms.SystemBaudeRate = ClsComms.eCommsSpeed.HighSpeed Then
+                    If cComms.SystemBaudRate = ClsComms.eCommsSpeed.HighSpeed Then
                         ' put the comms back to a reliable rate
                         cComms.SetSystemBaudRate(ClsComms.eCommsSpeed.LowSpeed)
                     End If

@@ -22,7 +22,7 @@ Public Module mdGlobals
     Public Const TAG_VERSION_HIGH_LIMIT As Single = 3.9
     Public Const pDST_VERSION As Single = 3.8             'this is the version of pDST firmware supported by the current host software
     Public Const GYRO_VERSION As Single = 3.9             'this is the version of G5 firmware which supports G5Gyro and X2Gyro
-    Public Const TAG_COFNIGURATION_BOUNDARY As Single = 3.7    'this is the tag version included in worksheets 
+    Public Const TAG_CONFIGURATION_BOUNDARY As Single = 3.7    'this is the tag version included in worksheets 
     Public Const WETDRY_VERSION As Single = 3.6           ' this is the version of G7 WET/DRY Firmware
 #End Region
 

@@ -590,7 +590,7 @@ Module mdUtils
 
     Function ADC2Pressure(ByVal ADC As Integer) As Single
 
-        If cIDBlock.PresureSensorType = ePressureSensorType.eI2C_Digital Then
+        If cIDBlock.PressureSensorType = ePressureSensorType.eI2C_Digital Then
             ' 1024 counts gives 0 and 3072 counts gives PressureRange.
             Return ((((ADC * 16) - 16384) * cLifeNote.PressureRange) / 32768)
         Else

@@ -101,7 +101,7 @@ Public Class DeployTests
         Ui.Run(Sub()
                    Host.ConnectNewTag(Sub(image) image(4) = image(4) Or 2) ' hardware word bit 1: integrated pop-off
                    Dim parameters As frmMissionParameters = Host.Forms.frmMissionParameters
-                   Assert.InRange(parameters.DTRealeaseDate.Value, DateTime.Now, DateTime.Now.AddDays(2)) ' the tag's hours to go
+                   Assert.InRange(parameters.DTReleaseDate.Value, DateTime.Now, DateTime.Now.AddDays(2)) ' the tag's hours to go
                    parameters.btn_cancel.PerformClick()
                    mdGlobals.ReleaseTime = 12
                    mdGlobals.ReleaseDateAndTime = DateTime.Today.AddDays(2100)

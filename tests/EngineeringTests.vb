@@ -38,10 +38,10 @@ Public Class EngineeringTests
                    form.Show()
                    Assert.Equal("Tag_Number_Allocation.csv", form.lblpath.Text)
                    Answers.ChooseFile(allocation)
-                   Ui.Invoke(form, "Label4_Click", form, EventArgs.Empty)
+                   Ui.Invoke(form, "lblpath_Click", form, EventArgs.Empty)
                    For Each expected As String In {"A00124", "A00125"}
                        Dim previous As String = cLifeNote.TagID
-                       Ui.Invoke(form, "Label3_Click", form, EventArgs.Empty)
+                       Ui.Invoke(form, "lblNewID_Click", form, EventArgs.Empty)
                        Assert.Equal(expected, form.lblNewID.Text)
                        form.btn_Updatenotebook.PerformClick()
                        form.btn_Connect.PerformClick()
