@@ -88,33 +88,32 @@ Lookforbyte:
         'Assumes WaitForReady has already been called.
         'Assumes WaitforReady has already been called - test this on real tags.
 
-        Dim DoC, TOD As Integer
+        Dim FirstWord, SecondWord As Integer
         Dim datacount As Integer = 0
-        DoC = CInt(GetPCtod)
-        TOD = CInt(GetPCdoc)
+        FirstWord = CInt(GetPCtod)
+        SecondWord = CInt(GetPCdoc)
 
         Select Case DiaryEvent
 
             Case eDiaryType.eDownload, eDiaryType.eDeploy, eDiaryType.eShipped
 
                 ' The first word holds minutes since midnight in its low 12 bits and the event
-                ' type in the top 4 bits. The second word holds the day count. Here DoC holds the
-                ' minutes from GetPCtod and TOD the days from GetPCdoc. Type 3 at 13:30 gives 810
-                ' Or 3 * 4096 = &H332A. ExpandDiary reads these back as value And &HFFF and bytes
-                ' 2-3.
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, DoC Or CInt(DiaryEvent) * 4096, CUShort(TOD), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
+                ' type in the top 4 bits. The second word holds the day count. Type 3 at 13:30
+                ' gives 810 Or 3 * 4096 = &H332A. ExpandDiary reads these back as value And &HFFF
+                ' and bytes 2-3.
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, FirstWord Or CInt(DiaryEvent) * 4096, CUShort(SecondWord), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
                     Call cRam.RamSetError(errmsg)
                     Return False
                 End If
                 ' add the host program version 
                 Threading.Thread.Sleep(10)
-                DoC = CInt(My.Application.Info.Version.Major.ToString)
+                FirstWord = My.Application.Info.Version.Major
                 ' The version goes out as Major in the first word and Minor * 256 + Revision in
                 ' the second, so ExpandDiary finds Minor in byte 7 and Revision in byte 6. Version
                 ' 2.5.3 gives 2 and &H0503, shown as "Host V2.5.3". Minor and Revision must each
                 ' fit in a byte to read back unchanged.
-                TOD = CInt(My.Application.Info.Version.Minor * 256.0 + My.Application.Info.Version.Revision)
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, DoC, CUShort(TOD), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
+                SecondWord = My.Application.Info.Version.Minor * 256 + My.Application.Info.Version.Revision
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, FirstWord, CUShort(SecondWord), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
                     Call cRam.RamSetError(errmsg)
                     Return False
                 End If
@@ -125,31 +124,31 @@ Lookforbyte:
                 ' A pop-off entry records the release time, not the current time. The minutes word
                 ' is HoursToGo * 60 and the day word is today's day count plus DaysToGo. HoursToGo
                 ' * 60 must stay under 4096 or it runs into the type bits.
-                DoC = CInt(cReleaseTimer.HoursToGo * 60)
-                TOD = CInt(DateDiff("d", G_DatumDate, Now.AddDays(cReleaseTimer.DaysToGo)))
+                FirstWord = cReleaseTimer.HoursToGo * 60
+                SecondWord = CInt(DateDiff("d", G_DatumDate, Now.AddDays(cReleaseTimer.DaysToGo)))
 
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, DoC Or CInt(DiaryEvent) * 4096, CUShort(TOD), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, FirstWord Or CInt(DiaryEvent) * 4096, CUShort(SecondWord), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
                     Call cRam.RamSetError(errmsg)
                     Return False
                 End If
                 Threading.Thread.Sleep(10)
-                DoC = CInt(My.Application.Info.Version.Major.ToString)
-                TOD = CInt(My.Application.Info.Version.Minor * 256.0 + My.Application.Info.Version.Revision)
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, DoC, CUShort(TOD), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
+                FirstWord = My.Application.Info.Version.Major
+                SecondWord = My.Application.Info.Version.Minor * 256 + My.Application.Info.Version.Revision
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, FirstWord, CUShort(SecondWord), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
                     Call cRam.RamSetError(errmsg)
                     Return False
                 End If
                 datacount = 8
 
             Case Else
-                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, CInt(DoC Or CInt(DiaryEvent) * 4096.0), CUShort(TOD), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
+                If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, FirstWord Or CInt(DiaryEvent) * 4096, CUShort(SecondWord), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
                     Call cRam.RamSetError(errmsg)
                     Return False
                 End If
                 If cIDBlock.FirmwareVersionNo >= 3.9 Then
-                    DoC = CInt(My.Application.Info.Version.Major.ToString)
-                    TOD = CInt(My.Application.Info.Version.Minor * 256.0 + My.Application.Info.Version.Revision)
-                    If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, DoC, CUShort(TOD), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
+                    FirstWord = My.Application.Info.Version.Major
+                    SecondWord = My.Application.Info.Version.Minor * 256 + My.Application.Info.Version.Revision
+                    If cComms.SendcmdBinary(ClsComms.eTagCommands.WRITEDIARY, FirstWord, CUShort(SecondWord), ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then
                         Call cRam.RamSetError(errmsg)
                         Return False
                     End If
