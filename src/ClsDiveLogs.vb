@@ -54,7 +54,7 @@ Public Class clsDiveLogs
     ''' </summary>
     Public Function MapDiveData(ByVal BlockSize As Integer) As Boolean
         '====================================================
-        Dim g, j As Integer
+        Dim TotalDiveBytes, j As Integer
         Dim ab() As Byte = Nothing
         Dim CurrentIndexBlockStart As Integer
         Dim L1 As Integer
@@ -107,12 +107,12 @@ Public Class clsDiveLogs
                     (IndexBuffer(j * pDiveIndexEntrySize + 2) * 65536.0) + _
                     (IndexBuffer(j * pDiveIndexEntrySize + 1) * 16777216.0)
 
-                g += L1
+                TotalDiveBytes += L1
             Next
-            'g is the total size of the fast log data
+            'TotalDiveBytes is the total size of the fast log data
             j = Math.Floor(cDeploynote.FastLogPointer / BlockSize)
-            ' FastLogPointer 16384, BlockSize 8192 and g 10000 mark blocks 2 and 3.
-            L1 = Math.Floor((g + cDeploynote.FastLogPointer) / BlockSize)
+            ' FastLogPointer 16384, BlockSize 8192 and TotalDiveBytes 10000 mark blocks 2 and 3.
+            L1 = Math.Floor((TotalDiveBytes + cDeploynote.FastLogPointer) / BlockSize)
             For j = j To L1
                 ' Only unmarked blocks are set to 1, so index blocks already marked 2 keep their
                 ' mark.
@@ -146,7 +146,7 @@ Public Class clsDiveLogs
 
         Dim j, k As Integer
         Dim ab() As Byte
-        Dim t2 As Integer
+        Dim IndexBlockAddress As Integer
         Dim BlockNo As Integer
         ReDim IndexBuffer(8191)
         ReDim ab(8191)
@@ -156,23 +156,23 @@ Public Class clsDiveLogs
         'so read in one block earlier
 
         If cComms.SourceFileName = Nothing Then
-            t2 = cIDBlock.TotalTagBytes - 8192
+            IndexBlockAddress = cIDBlock.TotalTagBytes - 8192
         Else
             ' In a saved image the ID block, RAM and life note come before tag memory, so their
             ' sizes are added to the address.
-            t2 = cIDBlock.Size + cIDBlock.RamSize + cLifeNote.Size + cIDBlock.TotalTagBytes - 8192
+            IndexBlockAddress = cIDBlock.Size + cIDBlock.RamSize + cLifeNote.Size + cIDBlock.TotalTagBytes - 8192
         End If
 
         Do
             If cComms.SourceFileName = Nothing Then
-                If cComms.GetSectorBlockBinary("Reading Fastlog Index ", t2, _
+                If cComms.GetSectorBlockBinary("Reading Fastlog Index ", IndexBlockAddress, _
                      CUShort(8192), 1, ClsComms.eMemLocation.External, ab) Then
                     MsgBox("Cannot get Fast Log Index")
                     Return True
                 End If
             Else
                 Try
-                    binfile.BaseStream.Position = t2
+                    binfile.BaseStream.Position = IndexBlockAddress
                     ab = binfile.ReadBytes(8192)
                 Catch ex As Exception
                     Return True
@@ -193,7 +193,7 @@ Public Class clsDiveLogs
                 pNoOfDives += 1
             Next
             ReDim Preserve IndexBuffer(IndexBuffer.GetUpperBound(0) + 8192)
-            t2 = t2 - 8192
+            IndexBlockAddress = IndexBlockAddress - 8192
         Loop
 
         ExpandIndex()
@@ -347,7 +347,7 @@ Public Class clsDiveLogs
     Public Sub CsvWetDryTable(ByVal CSV_File As StreamWriter)
         '=============================================
         Dim TheDive As SingleDive
-        Dim LastDryTimeSeen As Boolean
+        Dim DryTimePending As Boolean
         Dim NewStartSeen As Boolean = True
         Dim CurrentBlockNo As Integer
         Dim k As Integer
@@ -365,7 +365,7 @@ Public Class clsDiveLogs
                 End If
                 ' FOS is written straight after the start time as the fraction of a second.
                 CSV_File.Write((TheDive.StartTime.ToString & TheDive.FOS.ToString(("#.000"))) + ",")
-                LastDryTimeSeen = True
+                DryTimePending = True
                 Do
                     If TheDive.DryTime <> G_DatumDate Then
                         If TheDive.DryTime = TheDive.StartTime Then
@@ -373,7 +373,7 @@ Public Class clsDiveLogs
                         Else
                             CSV_File.WriteLine(TheDive.DryTime & ".00")
                         End If
-                        LastDryTimeSeen = False
+                        DryTimePending = False
                         ' The next dive is looked at only to see whether a new block starts. k is
                         ' put back so the For loop steps onto it normally.
                         If k = DiveList.Count - 1 Then Continue For
@@ -397,7 +397,7 @@ Public Class clsDiveLogs
 
             ' Covers the last run of dives, which left the loop through Exit For without a dry
             ' time.
-            If LastDryTimeSeen = True Then
+            If DryTimePending = True Then
                 CSV_File.WriteLine("No dry time seen before block ended")
             End If
         End If

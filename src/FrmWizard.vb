@@ -171,7 +171,7 @@ Public Class frmWizard
         Dim DPL_Array(1000, 1) As String
         Dim i As Integer
         Dim x As Integer
-        Dim blocks As Integer
+        Dim LineCount As Integer
         With chgDlg
             .Filter = "Saved Tag Deployment dpl files (*.dpl)|*.dpl"
             .FileName = Nothing
@@ -213,7 +213,7 @@ Public Class frmWizard
             Loop Until Reader.EndOfStream
             Reader.Close()
 
-            blocks = i
+            LineCount = i
             ' Index 0 holds the comment line. An empty comment skips the confirmation prompt.
             If LTrim(DPL_Array(0, 1)) <> Nothing Then
                 If MsgBox("File comment is... " & vbCrLf _
@@ -329,15 +329,15 @@ Public Class frmWizard
                 DataBlocks(i).RptCount = DPL_Array(pos + 22 + x, 1)
                 pos = pos + 31
                 i += 1
-                ' The last line read, at index blocks - 1, is the "G Corrected" line after the
+                ' The last line read, at index LineCount - 1, is the "G Corrected" line after the
                 ' final block.
-            Loop Until pos >= blocks - 1
+            Loop Until pos >= LineCount - 1
 
             If My.Settings.Accel_Correction_Enable AndAlso (cIDBlock.TagType = eTagType.G7 Or cIDBlock.TagType = eTagType.G7_pDST) Then 'global setting to use Gcorrected data -tied to G7 tags only
                 ' The last line read is the "G Corrected" line WriteDPL writes after the blocks.
                 ' It is applied only for G7 and G7 pDST tags when the setting is on.
-                If DPL_Array(blocks - 1, 0).Contains("G Corrected") Then
-                    cDeploynote.AccelCorrection = (IIf(DPL_Array(blocks - 1, 1).Contains("True"), True, False))
+                If DPL_Array(LineCount - 1, 0).Contains("G Corrected") Then
+                    cDeploynote.AccelCorrection = (IIf(DPL_Array(LineCount - 1, 1).Contains("True"), True, False))
                     frmMissionParameters.ChkAccelCorrection.Checked = cDeploynote.AccelCorrection
                 End If
 
@@ -466,9 +466,9 @@ Public Class frmWizard
             ' The loop runs over the new tag's signature length. Index groups: 0–7 sensors, 8
             ' firmware, 9 logging mode, 10–13 memory, 14 pressure range, 15 tag type. Only the
             ' first mismatch is reported, then the connect page opens again.
-            Dim dummy() As Single = cLifeNote.TagSignature
-            For i = 0 To UBound(dummy)
-                If dummy(i) <> G_TagSignature(i) Then
+            Dim NewSignature() As Single = cLifeNote.TagSignature
+            For i = 0 To UBound(NewSignature)
+                If NewSignature(i) <> G_TagSignature(i) Then
                     Select Case i
                         Case 0 To 7
                             MsgBox("This tag has different sensors to the original tag", MsgBoxStyle.Exclamation)
@@ -590,7 +590,7 @@ Public Class frmWizard
                     .WriteLine("Repeat Count: " & CStr(DataBlocks(i).RptCount))
 
                 Next
-                ' This must stay the last line. The loader reads it at index blocks - 1.
+                ' This must stay the last line. The loader reads it at index LineCount - 1.
                 .WriteLine("G Corrected: " & CStr(cDeploynote.AccelCorrection))
 
 

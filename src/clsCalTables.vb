@@ -20,22 +20,22 @@ Public  Class clsCalTables
     ''' throws.
     ''' </summary>
     Function Get_Cal_Tables(Optional ByRef binfile As BinaryReader = Nothing) As Boolean
-        Dim dhc As New clsG5HostEx
+        Dim ReadFailure As New clsG5HostEx
         If cComms.SourceFileName = Nothing Then
             If cComms.GetSectorBlockBinary("Reading Data ", cIDBlock.TemperatureTableAddr, CAL_TABLE_SIZE, 1, ClsComms.eMemLocation.Internal, pTempComp) Then
-                Throw dhc
+                Throw ReadFailure
             End If
             FrmWorkingForm.UpdateProgress(1)
             If cComms.GetSectorBlockBinary("Reading Data ", cIDBlock.PressureTableAddr, CAL_TABLE_SIZE, 1, ClsComms.eMemLocation.Internal, pPressureComp) Then
-                Throw dhc
+                Throw ReadFailure
             End If
             FrmWorkingForm.UpdateProgress(2)
             If cComms.GetSectorBlockBinary("Reading Data ", cIDBlock.TonPTableAddr, CAL_TABLE_SIZE, 1, ClsComms.eMemLocation.Internal, pTonPComp) Then
-                Throw dhc
+                Throw ReadFailure
             End If
             FrmWorkingForm.UpdateProgress(3)
             If cComms.GetSectorBlockBinary("Reading Data ", cIDBlock.ClockTableAddr, CLOCK_TABLE_SIZE, 1, ClsComms.eMemLocation.Internal, pClockComp) Then
-                Throw dhc
+                Throw ReadFailure
             End If
             FrmWorkingForm.UpdateProgress(4)
         Else

@@ -76,7 +76,7 @@ Public Class ClsComms
 
 	Private Hold As Boolean
 	Private SendingData As Boolean
-	Private pCommsType As Short
+	Private pHeaderSize As Short
 	Private Talking As Boolean
 	Private commfault As CommsResponse
 	Private txcommfault As Boolean
@@ -378,10 +378,10 @@ Public Class ClsComms
 			' the 8-byte commands are only supported on FW 3.41 + ( added to support the 64Mbit SST chip )
 			' the new-style 'static-flag' commands are supported by a special sub
 			pRead_Size = SizeOrData
-			' GETID always uses the 6-byte form, whatever version cIDBlock holds. pCommsType is
+			' GETID always uses the 6-byte form, whatever version cIDBlock holds. pHeaderSize is
 			' both the header length and the offset of the command echo in the reply.
 			If command = eTagCommands.GETID Or cIDBlock.FirmwareVersionNo < EIGHT_BYTE_COMMS Then
-				pCommsType = 6
+				pHeaderSize = 6
 				' Example: GETSECTOR (&H55) at address &H432, 1 byte, internal, goes out as 55 32
 				' 04 01 80 E2, with E2 the XOR of the first five bytes.
 				ReDim CommBuff(5)
@@ -402,7 +402,7 @@ Public Class ClsComms
 				' data transmission error checking
 			Else
 				' New style 8-byte command + response
-				pCommsType = 8
+				pHeaderSize = 8
 				ReDim CommBuff(7)
 				CommBuff(0) = command
 
@@ -433,13 +433,13 @@ Public Class ClsComms
 			If CommType = CommsType.RetrievingData Then
 				' Echoed header, command echo, data and checksum. Example: 8-byte header and 256
 				' data bytes give 1 + 8 + 256 + 1 = 266 bytes.
-				.ReceivedBytesThreshold = 1 + pCommsType + SizeOrData + CHECKSUMSIZE
+				.ReceivedBytesThreshold = 1 + pHeaderSize + SizeOrData + CHECKSUMSIZE
 			Else
-				.ReceivedBytesThreshold = 1 + pCommsType
+				.ReceivedBytesThreshold = 1 + pHeaderSize
 			End If
 			' Drops stale bytes so the threshold counts only this reply.
 			.DiscardInBuffer()
-			.Write(CommBuff, 0, pCommsType)
+			.Write(CommBuff, 0, pHeaderSize)
 
 			' Reset before waiting; the DataReceived handler or the timer tick overwrites it.
 			commfault = CommsResponse.CommsOK
@@ -517,12 +517,12 @@ Public Class ClsComms
 
 	''' <summary>
 	''' Runs each time bytes arrive, on the serial port's event thread. A reply holds the echoed
-	''' command header (pCommsType bytes), one more copy of the command byte, then for reads the
+	''' command header (pHeaderSize bytes), one more copy of the command byte, then for reads the
 	''' data and its XOR checksum. Nothing is read until the threshold set by the sender has been
 	''' reached.
 	''' </summary>
 	Private Sub Scomm_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles Scomm.DataReceived
-		Static i As Byte
+		Static SavedCommand As Byte
 		On Error GoTo L0
 
 		Dim CommsBytesToRead As Integer = Scomm.BytesToRead
@@ -538,10 +538,10 @@ Public Class ClsComms
 		If SendingData = False Then
 			Select Case G_binarybuffer(0)
 				Case eTagCommands.GETID, eTagCommands.GETSECTOR
-					If G_binarybuffer(0) = G_binarybuffer(pCommsType) Then
+					If G_binarybuffer(0) = G_binarybuffer(pHeaderSize) Then
 						' Moves the data and its checksum down to index 0. With an 8-byte header
 						' and pRead_Size 256, bytes 9 to 265 become bytes 0 to 256.
-						Array.ConstrainedCopy(G_binarybuffer, pCommsType + ECHOSIZE, G_binarybuffer, 0, pRead_Size + CHECKSUMSIZE)
+						Array.ConstrainedCopy(G_binarybuffer, pHeaderSize + ECHOSIZE, G_binarybuffer, 0, pRead_Size + CHECKSUMSIZE)
 						Array.Resize(G_binarybuffer, pRead_Size + CHECKSUMSIZE)
 
 						' check data integrity - if alright, remove the trailing checksum
@@ -555,10 +555,10 @@ Public Class ClsComms
 					End If
 					Hold = False
 				Case eTagCommands.WRITEFLASH
-					If G_binarybuffer(0) = G_binarybuffer(pCommsType) Then
+					If G_binarybuffer(0) = G_binarybuffer(pHeaderSize) Then
 						' Keeps the WRITEFLASH command byte across events, because the tag's reply
 						' to the data block must end with it.
-						i = G_binarybuffer(0)
+						SavedCommand = G_binarybuffer(0)
 						SendingData = True
 						' The data block goes out from inside this handler, and the tag's answer
 						' to it is handled by the SendingData branch below.
@@ -575,7 +575,7 @@ Public Class ClsComms
 		Else
 			' Second stage of a flash write: the last byte of the reply must match the saved
 			' command byte.
-			If G_binarybuffer(G_binarybuffer.GetUpperBound(0)) <> i Then commfault = CommsResponse.DataTransmissionError
+			If G_binarybuffer(G_binarybuffer.GetUpperBound(0)) <> SavedCommand Then commfault = CommsResponse.DataTransmissionError
 			SendingData = False
 			Hold = False
 		End If

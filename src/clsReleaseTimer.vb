@@ -68,7 +68,7 @@ Public Class clsReleaseTimer
     'Resets timer with cut down function - has to be consitent with the release time
     '
     Public Function SetPopOffTimer() As Boolean
-        Dim dtpPrev As Date
+        Dim TodayMidnight As Date
         Dim i As Integer
 
         If cIDBlock.IntegratedPopoff = False Then
@@ -76,14 +76,14 @@ Public Class clsReleaseTimer
             Exit Function
         End If
 
-        dtpPrev = Now.Date
+        TodayMidnight = Now.Date
 
         Array.Clear(abRawTimerDays, 0, abRawTimerDays.Length)
         Array.Clear(abRawTimerHrs, 0, abRawTimerHrs.Length)
 
         pHoursToGo = ReleaseTime
         ' Counts calendar days from today's midnight, so any release time today gives 0.
-        pDaysToGo = DateDiff(DateInterval.Day, dtpPrev, ReleaseDateAndTime)
+        pDaysToGo = DateDiff(DateInterval.Day, TodayMidnight, ReleaseDateAndTime)
 
         ReleaseDateAndTime = New Date(ReleaseDateAndTime.Year, ReleaseDateAndTime.Month, ReleaseDateAndTime.Day, ReleaseTime, 0, 0)
         ' The limit is on the whole time to release, in hours, as the release date picker's.

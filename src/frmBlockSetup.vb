@@ -577,7 +577,7 @@ Public Class frmBlockSetup
     Public Sub MemCalcs(ByVal Mem As Integer)
         Dim MemCurUsed As Single
         Dim MemPercentUsed As Single
-        Dim mem2 As Integer
+        Dim HalfPercentMem As Integer
         Dim myTabPage As TabUserControl
 
 
@@ -601,17 +601,17 @@ Public Class frmBlockSetup
         myTabPage.lblMemusedVal.ForeColor = Color.Blue
 
         'Display amount of memory used in bytes
-        mem2 = cIDBlock.TimeSeriesMemorySize / 200 '0.5%
+        HalfPercentMem = cIDBlock.TimeSeriesMemorySize / 200 '0.5%
         MemCurUsed = Mem / 1048576
         MemPercentUsed = Mem / cIDBlock.TimeSeriesMemorySize * 100
 
         ' Below the threshold the label shows "<threshold" and the bar is pinned at 0.5%.
-        If Mem < mem2 Then
+        If Mem < HalfPercentMem Then
             ' Three decimals keep very small thresholds from showing as 0.00 MB.
-            If mem2 / 1048576 < 0.005 Then
-                myTabPage.lblMemusedVal.Text = "<" & (mem2 / (1048576)).ToString("0.##0 MB") & " (0.5%)"
+            If HalfPercentMem / 1048576 < 0.005 Then
+                myTabPage.lblMemusedVal.Text = "<" & (HalfPercentMem / (1048576)).ToString("0.##0 MB") & " (0.5%)"
             Else
-                myTabPage.lblMemusedVal.Text = "<" & (mem2 / (1048576)).ToString("0.#0 MB") & " (0.5%)"
+                myTabPage.lblMemusedVal.Text = "<" & (HalfPercentMem / (1048576)).ToString("0.#0 MB") & " (0.5%)"
             End If
             MemPercentUsed = 0.5
             p.Value = MemPercentUsed

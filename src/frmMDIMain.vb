@@ -590,7 +590,7 @@ Public Class frmMDIMain
 
     Private Sub mnuConvertToCSV_Click(sender As Object, e As EventArgs) Handles mnuConvertToCSV.Click
         Dim MessageBoxText As String = "Conversion completed OK"
-        Dim MessageBoxIcon As Windows.Forms.MessageBoxIcon = MessageBoxIcon.Information
+        Dim ResultIcon As Windows.Forms.MessageBoxIcon = MessageBoxIcon.Information
 
         Try
             Dim x As New OpenFileDialog
@@ -611,13 +611,13 @@ Public Class frmMDIMain
             'don't down load binart file just convert to CSV
             If OutputData(x.FileName, IIf((cRam.GetTagMode And 1) <> 0, eLoggingMode.Verification, eLoggingMode.Normal), cDeploynote.DeploymentBlockData, cDiveLogs.DiveData) Then
                 MessageBoxText = "File conversion failed"
-                MessageBoxIcon = Windows.Forms.MessageBoxIcon.Exclamation
+                ResultIcon = Windows.Forms.MessageBoxIcon.Exclamation
             End If
 
             CloseAllForms()
 
             SetLastFolder(x.FileName)
-            MessageBox.Show(MessageBoxText, "File Conversion", MessageBoxButtons.OK, MessageBoxIcon)
+            MessageBox.Show(MessageBoxText, "File Conversion", MessageBoxButtons.OK, ResultIcon)
             x = Nothing
         Catch ex As Exception
             MsgBox("Conversion failure" + vbCrLf + ex.Message)
@@ -798,27 +798,28 @@ Public Class frmMDIMain
         mdUtils.Normal()
     End Sub
     Sub Clock_Set()
-        Dim tmp As UInt16 = 0
-        Dim tmpm As UInt16 = 0
-        Dim tmpd As UInt16 = 0
+        Dim MinutesLeft As UInt16 = 0
+        Dim MinutesHigh As UInt16 = 0
+        Dim DaysSinceDatum As UInt16 = 0
         Dim sec As Byte = 0
         With dtpTime
-            ' Example: dtpTime at 14:30:20 gives sec = 40 and tmp = 1440 - 870 = 570 minutes. Days
-            ' since G_DatumDate must fit in UInt16 (0 to 65,535), or the CType conversion throws.
+            ' Example: dtpTime at 14:30:20 gives sec = 40 and MinutesLeft = 1440 - 870 = 570
+            ' minutes. Days since G_DatumDate must fit in UInt16 (0 to 65,535), or the CType
+            ' conversion throws.
             sec = 60 - .Second
             'total minutes left to add to the clock
-            tmp = 60 * 24 - (.Hour * 60 + .Minute)
-            tmpd = CType((dtpTime - G_DatumDate).Days, UInt16)
+            MinutesLeft = 60 * 24 - (.Hour * 60 + .Minute)
+            DaysSinceDatum = CType((dtpTime - G_DatumDate).Days, UInt16)
         End With
 
         cComms.WriteData("Setting the tags clock", &H207, sec, eWriteOptions.Write_Only)
-        ' 570 splits into high byte tmpm = 2 and low byte 58 (2 x 256 + 58), written to &H20A and
-        ' &H20B. Seconds are written without read-back; minutes and days are validated.
-        tmpm = CType(Math.Floor(tmp / 256), UInt16)
-        tmp -= tmpm * 256
-        cComms.WriteData("Setting the tags clock", &H20A, tmp, eWriteOptions.Write_Validate)
-        cComms.WriteData("Setting the tags clock", &H20B, tmpm, eWriteOptions.Write_Validate)
-        cComms.WriteData("Setting the tags clock", &H20C, tmpd, eWriteOptions.Write_Validate)
+        ' 570 splits into high byte MinutesHigh = 2 and low byte 58 (2 x 256 + 58), written to
+        ' &H20A and &H20B. Seconds are written without read-back; minutes and days are validated.
+        MinutesHigh = CType(Math.Floor(MinutesLeft / 256), UInt16)
+        MinutesLeft -= MinutesHigh * 256
+        cComms.WriteData("Setting the tags clock", &H20A, MinutesLeft, eWriteOptions.Write_Validate)
+        cComms.WriteData("Setting the tags clock", &H20B, MinutesHigh, eWriteOptions.Write_Validate)
+        cComms.WriteData("Setting the tags clock", &H20C, DaysSinceDatum, eWriteOptions.Write_Validate)
 
         pClockset = True
         cDiary.WriteDiaryEntry(eDiaryType.eClockSetTime, "Diary update for Clock Set failed")
@@ -1017,12 +1018,12 @@ Public Class frmMDIMain
 
     Public Sub ViewExtPage()
         Dim PageNo As Long
-        Dim Dummy As String = ""
+        Dim PageInput As String = ""
         Dim j As Long
         Dim header() As String
         Dim i As Integer
         Dim intSelect As Long
-        Dim Show As Boolean
+        Dim ShowDecoded As Boolean
 
         Dim myGenList As New frmGenList
         HourGlass()
@@ -1030,11 +1031,11 @@ Public Class frmMDIMain
             ' A PageToShow set elsewhere is offered once as the default and then reset to -1, so
             ' the next call prompts from 0.
             If PageToShow < 0 Then
-                Dummy = InputBox("Enter Page number to view", _
+                PageInput = InputBox("Enter Page number to view", _
                          "Flash viewing Utility", _
                          0)
             Else
-                Dummy = InputBox("View Selected External Page", _
+                PageInput = InputBox("View Selected External Page", _
                          "Flash viewing Utility", _
                          PageToShow)
                 PageToShow = -1
@@ -1042,11 +1043,11 @@ Public Class frmMDIMain
 
             ' Cancel returns an empty string, equal to Nothing, so the view ends here with the
             ' cursor restored. Val of non-numeric text gives page 0.
-            If Dummy = Nothing Then
+            If PageInput = Nothing Then
                 Normal()
                 Exit Sub
             End If
-            PageNo = Val(Dummy)
+            PageNo = Val(PageInput)
         Else
             PageNo = mdGlobals.LifeNote
         End If
@@ -1063,9 +1064,9 @@ Public Class frmMDIMain
                                MsgBoxStyle.YesNoCancel, _
                                "Choose display type for Deployment Notebook")
             If intSelect = vbNo Then
-                Show = True
+                ShowDecoded = True
             ElseIf intSelect = vbYes Then
-                Show = False
+                ShowDecoded = False
             Else
                 Normal()
                 Exit Sub
@@ -1084,7 +1085,7 @@ Public Class frmMDIMain
 
         myGenList.Hide()
 
-        If PageNo = cIDBlock.DeployNoteOffset And Show Then
+        If PageNo = cIDBlock.DeployNoteOffset And ShowDecoded Then
             Dim cnt As Integer = (pBuffer(0) + pBuffer(1) * 256)
             myGenList.Tag = "DEPLOYNOTEVIEW"
             myGenList.Text = "Retrieved Deployment Notebook Data"

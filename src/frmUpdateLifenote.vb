@@ -153,10 +153,9 @@ Public Class frmUpdateLifenote
         ' Only the first field of the last line read counts, so the file's final line must hold
         ' the highest ID. The field must be at least six characters, one letter then five digits,
         ' or the Substring or CInt throws. For example, "A00123" gives 124, formatted as "A00124".
-        Dim Tmp3 As String = Format(CInt(SplitData(0).Substring(1, 5)) + 1, "00000")
-        Tmp3 = "A" & Tmp3
-        Dim Tmp4 As String = Tmp3
-        Return (Tmp4)
+        Dim NextID As String = Format(CInt(SplitData(0).Substring(1, 5)) + 1, "00000")
+        NextID = "A" & NextID
+        Return NextID
     End Function
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
