@@ -12,7 +12,7 @@ Public  Class clsCalTables
     Dim pTempComp() As Byte = New Byte(CAL_TABLE_SIZE - 1) {}
     Dim pPressureComp() As Byte = New Byte(CAL_TABLE_SIZE - 1) {}
     Dim pTonPComp() As Byte = New Byte(CAL_TABLE_SIZE - 1) {}
-    Dim pClockComp() As Byte = New Byte(256 - 1) {}
+    Dim pClockComp() As Byte = New Byte(CLOCK_TABLE_SIZE - 1) {}
 
     ''' <summary>
     ''' Reads from the device when no source file is set. Otherwise it reads from binfile, which
@@ -140,7 +140,7 @@ Public  Class clsCalTables
             ' example, FE FF inverts to 1 and shows as -2.
             s = IIf(c(i + width - 1) > 127, 255, 0)
             For k As Integer = 0 To width - 1
-                LineString(tmp + 1) = CDbl(LineString(tmp + 1)) + (c(i + k) Xor s) * CDbl(Math.Pow(256, k))
+                LineString(tmp + 1) = CDbl(LineString(tmp + 1)) + (c(i + k) Xor s) * Math.Pow(256, k)
             Next
             If s <> 0 Then
                 LineString(tmp + 1) = "-" & CDbl(LineString(tmp + 1)) + 1
@@ -196,8 +196,7 @@ Public  Class clsCalTables
             fn.WriteLine("T on P Compensation Table")
             count = 0
             For i As Integer = 0 To UBound(pTonPComp) Step 2
-                ' CLOCK_TABLE_SIZE is 256 here, so it acts as the high-byte weight.
-                Tmp = CInt(pTonPComp(i) + pTonPComp(i + 1) * CLOCK_TABLE_SIZE)
+                Tmp = pTonPComp(i) + pTonPComp(i + 1) * 256
                 ' 65534 becomes 65536 - 65534 = 2 and is written as "-2".
                 If Tmp > 32767 Then
                     Tmp = CInt(System.Math.Pow(2, 16) - Tmp)

@@ -219,12 +219,12 @@ Public Class ClsComms
 			Return True
 		End If
 
-		msgstr = vbTab & "Tag version incorrect!" & vbCr & vbLf & "Host is only compatible with versions " & Format(3.6F, "#.0") & " to " & 3.9F
+		msgstr = vbTab & "Tag version incorrect!" & vbCr & vbLf & "Host is only compatible with versions " & Format(TAG_VERSION_LOW_LIMIT, "#.0") & " to " & TAG_VERSION_HIGH_LIMIT
 		' Accepted firmware range is 3.6 to 3.9.
-		If cIDBlock.FirmwareVersionNo < 3.6F Then
+		If cIDBlock.FirmwareVersionNo < TAG_VERSION_LOW_LIMIT Then
 			MsgBox(msgstr)
 			Return True
-		ElseIf cIDBlock.FirmwareVersionNo > 3.9F Then
+		ElseIf cIDBlock.FirmwareVersionNo > TAG_VERSION_HIGH_LIMIT Then
 			MsgBox(msgstr)
 			Return True
 		End If
@@ -239,7 +239,7 @@ Public Class ClsComms
 			Dim B As Byte, Err As Integer
 			' Check if the tag is busy before readind
 			Err = SendcmdBinary(eTagCommands.GETSECTOR, cIDBlock.LazyEraseStateAddr, 1, eMemLocation.Internal, CommsType.RetrievingData)
-			If Err <> 0 Then
+			If Err <> CommsResponse.CommsOK Then
 				MessageBox.Show("Error reading tag busy state, Please re-try", "Connection Issue", MessageBoxButtons.OK, MessageBoxIcon.Information)
 				frmMDIMain.MDIStatus.Text = Nothing
 				Return True
@@ -254,11 +254,11 @@ Public Class ClsComms
 		End If
 
 		' Take the tag out of deep sleep
-		If cComms.WriteData(Nothing, 1074, 0, eWriteOptions.Write_Validate) Then
+		If cComms.WriteData(Nothing, G_LPM4_PW1, 0, eWriteOptions.Write_Validate) Then
 			MessageBox.Show("Failed to force tag out of Deep Sleep - Please reconnect", "Connection Issue", MessageBoxButtons.OK, MessageBoxIcon.Information)
 			Return True
 		End If
-		If cComms.WriteData(Nothing, 1075, 0, eWriteOptions.Write_Validate) Then
+		If cComms.WriteData(Nothing, G_LPM4_PW2, 0, eWriteOptions.Write_Validate) Then
 			MessageBox.Show("Failed to force tag out of Deep Sleep - Please reconnect", "Connection Issue", MessageBoxButtons.OK, MessageBoxIcon.Information)
 			Return True
 		End If
@@ -306,9 +306,9 @@ Public Class ClsComms
 			End If
 		Else
 			' For 3.7 and higher, the tag type will be identified in the hardware version member of the id-block
-			If cIDBlock.HardwareVersionBit(2) Then
+			If cIDBlock.HardwareVersionBit(clsIDBlock.eHardwareBits.ePDST) Then
 				ConnectTag_Type = "PDST"
-			ElseIf Not cIDBlock.HardwareVersionBit(1) Then
+			ElseIf Not cIDBlock.HardwareVersionBit(clsIDBlock.eHardwareBits.eG6) Then
 				ConnectTag_Type = "G5"
 			Else
 				ConnectTag_Type = "G6"
@@ -433,9 +433,9 @@ Public Class ClsComms
 			If CommType = CommsType.RetrievingData Then
 				' Echoed header, command echo, data and checksum. Example: 8-byte header and 256
 				' data bytes give 1 + 8 + 256 + 1 = 266 bytes.
-				.ReceivedBytesThreshold = 1 + pHeaderSize + SizeOrData + CHECKSUMSIZE
+				.ReceivedBytesThreshold = ECHOSIZE + pHeaderSize + SizeOrData + CHECKSUMSIZE
 			Else
-				.ReceivedBytesThreshold = 1 + pHeaderSize
+				.ReceivedBytesThreshold = ECHOSIZE + pHeaderSize
 			End If
 			' Drops stale bytes so the threshold counts only this reply.
 			.DiscardInBuffer()
@@ -838,7 +838,7 @@ L0:
 	Public Function BinaryImage(ByVal binfn As String) As Boolean
 
 		Dim binwr As System.IO.BinaryWriter, binfs As System.IO.FileStream, buffer() As Byte, m As Integer, blocksize As Integer
-		blocksize = 8192
+		blocksize = G_DOWNLOAD_BLOCK_SIZE
 
 		SetLastFolder(binfn)
 		' open the binary file
@@ -860,7 +860,7 @@ L0:
 		If Me.TagCommsSpeed = eCommsSpeed.HighSpeed Then
 			' The largest reply is then 1 + 8 + 32768 + 1 = 32778 bytes, which fits the 40960-byte
 			' read buffer.
-			blocksize = 32768
+			blocksize = G_DOWNLOAD_BLOCK_SIZE_HIGHSPEED
 			If Me.SetSystemBaudRate(eCommsSpeed.HighSpeed) Then
 				binwr.Close()
 				Return True
@@ -896,9 +896,8 @@ L0:
 
 		' dump Calibration tables
 		Try
-			Dim throwaway As System.IO.BinaryReader = Nothing
 			' A failure here shows a message, but the image is still kept and False returned.
-			If cCalTables.Get_Cal_Tables(throwaway) Then
+			If cCalTables.Get_Cal_Tables() Then
 				Throw New ArgumentException("Could not read Calibration tables from tag")
 			End If
 			cCalTables.BinDump(binwr)

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Holds one copy of the tag's RAM in pRamData, where index 0 is tag address &amp;H200 (512). The
-''' address-based readers subtract 512. ExpandRam uses array indexes directly.
+''' Holds one copy of the tag's RAM in pRamData, where index 0 is tag address RAMBASE (&amp;H200).
+''' The address-based readers subtract RAMBASE. ExpandRam uses array indexes directly.
 ''' </summary>
 Public Class clsRam
 
@@ -71,9 +71,9 @@ Public Class clsRam
             Array.ConstrainedCopy(G_abFileData, cIDBlock.Size, pRamData, 0, pRamData.Length)
         Else
 
-            ' &H200 is the tag address that maps to pRamData(0).
+            ' RAMBASE is the tag address that maps to pRamData(0).
             If cComms.GetSectorBlockBinary _
-            ("Reading RAM from Tag", &H200, cIDBlock.RamSize, 1, ClsComms.eMemLocation.Internal, pRamData) Then
+            ("Reading RAM from Tag", RAMBASE, cIDBlock.RamSize, 1, ClsComms.eMemLocation.Internal, pRamData) Then
 
                 Return True
             End If
@@ -121,9 +121,9 @@ Public Class clsRam
             'Note: this is approximate because it is dependent on the lazy erase map contents
             '      (which for dumped MissionDeployed tags is probably goodram)
             Dim cc1 As Integer, fcount As Integer, LazyEraseMapAddr As Int32
-            ' The map address is a tag address. Subtracting 2^9 (512) turns it into a pRamData
+            ' The map address is a tag address. Subtracting RAMBASE turns it into a pRamData
             ' index.
-            LazyEraseMapAddr = cIDBlock.LazyEraseMapAddr - 2 ^ 9
+            LazyEraseMapAddr = cIDBlock.LazyEraseMapAddr - RAMBASE
             pLazyEraseTime = 0 'default
             If cIDBlock.LazyErase = True Then
                 ' Each clear bit in the map adds 3. Set bits add nothing.
@@ -204,7 +204,7 @@ Public Class clsRam
 
         If cComms.SourceFileName <> Nothing Or cComms.TagConnected Then
 
-            Return pRamData(addr - 512)
+            Return pRamData(addr - RAMBASE)
 
         Else
 
@@ -236,7 +236,7 @@ Public Class clsRam
 
         If cComms.SourceFileName <> Nothing Or cComms.TagConnected Then
 
-            Return pRamData(addr - 512)
+            Return pRamData(addr - RAMBASE)
 
         Else
 
@@ -264,7 +264,7 @@ Public Class clsRam
         Dim c(0) As Byte
 
         If cComms.SourceFileName <> Nothing Or cComms.TagConnected Then
-            c(0) = pRamData(addr - 512)
+            c(0) = pRamData(addr - RAMBASE)
         Else
             MsgBox("Must have a Tag must connected or an open binary file")
             Return 255
@@ -330,7 +330,7 @@ Public Class clsRam
 
 
             For c = 0 To ct.GetUpperBound(0)
-                ct(c) = pRamData(addr + c - 512)
+                ct(c) = pRamData(addr + c - RAMBASE)
             Next
 
         Else
@@ -397,7 +397,7 @@ Public Class clsRam
 
         Dim TimeBytes(6) As Byte
 
-        If cComms.GetSectorBlockBinary("", &H207, 7, 1, ClsComms.eMemLocation.Internal, TimeBytes) Then
+        If cComms.GetSectorBlockBinary("", eTagFixedRam.TAGSECS, 7, 1, ClsComms.eMemLocation.Internal, TimeBytes) Then
             Return True
         End If
 
@@ -426,7 +426,7 @@ Public Class clsRam
 
         If cComms.SourceFileName <> Nothing Or cComms.TagConnected Then
 
-            z(0) = pRamData(addr - 512)
+            z(0) = pRamData(addr - RAMBASE)
 
         Else
 
@@ -547,7 +547,7 @@ Public Class clsRam
         If Validate = True Then
             ' Write the changed RAM Address value to the Tag, with read-back validation
             If Not (cComms.WriteData("", Address, tempByte(0), eWriteOptions.Write_Validate)) Then
-                pRamData(Address - 512) = tempByte(0)
+                pRamData(Address - RAMBASE) = tempByte(0)
                 Return False
             Else
                 Return True
@@ -557,7 +557,7 @@ Public Class clsRam
             If cComms.WriteData("", Address, tempByte(0), eWriteOptions.Write_Only) Then
                 Return True
             Else
-                pRamData(Address - 512) = tempByte(0)
+                pRamData(Address - RAMBASE) = tempByte(0)
                 Return False
             End If
         End If
@@ -627,8 +627,7 @@ Public Class clsRam
             ' Words are 2 bytes apart: descript(c) sits at BaseRamPointer + 2c.
             cRam.GetRamValue(BaseRamPointer + c * 2, clsRam.FetchSize.FetchInt, ramval)
             hed(1) = ramval.ToString
-            ' Hex parses the decimal string back to a number, so 4660 shows as 1234.
-            hed(2) = Hex(hed(1))
+            hed(2) = Hex(ramval)
             frmRamparm.AddLine(hed)
 
         Next
@@ -639,7 +638,7 @@ Public Class clsRam
             ' is 2c beyond that.
             cRam.GetRamValue(BaseRamPointer + (UBound(descript) + 1) * 2 + c * 2, clsRam.FetchSize.FetchInt, ramval)
             hed(1) = ramval.ToString
-            hed(2) = Hex(hed(1))
+            hed(2) = Hex(ramval)
             frmRamparm.AddLine(hed)
 
         Next
@@ -746,7 +745,7 @@ Public Class clsRam
         frmDump.headers(hed)
         cc1 = 0
 
-        hed(0) = Hex(512)
+        hed(0) = Hex(RAMBASE)
 
         For c = 0 To base - 1 Step step1
 
@@ -754,9 +753,9 @@ Public Class clsRam
             cc1 += 1
             If cc1 = cols Then
                 frmDump.AddLine(hed)
-                ' Row labels are tag addresses: row n starts at 512 + 16n. The label is counted
+                ' Row labels are tag addresses: row n starts at RAMBASE + 16n. The label is counted
                 ' from rows already in the list, so the list must start empty.
-                hed(0) = Hex((frmDump.lvWindow.Items.Count * cols) + 512)
+                hed(0) = Hex((frmDump.lvWindow.Items.Count * cols) + RAMBASE)
                 cc1 = 0
             End If
         Next
@@ -808,48 +807,46 @@ Public Class clsRam
 
         'indicate the  Ram GFLag settings
         Dim fbbase(10) As Byte
-        ' 526 is &H20E (GFlags). 527 is &H20F, the byte ExpandRam keeps as pTagMode.
-        GetRamByte(526, fbbase)
+        ' mode is the byte ExpandRam keeps as pTagMode.
+        GetRamByte(Gflags, fbbase)
         hed(0) = "GFlags"
-        ' Hex converts the byte's decimal string back to a number before formatting.
-        hed(1) = Hex(fbbase(0).ToString)
-        hed(2) = Hex(526).ToString
+        hed(1) = Hex(fbbase(0))
+        hed(2) = Hex(Gflags)
         frmRam.AddLine(hed)
         ShowByte(fbbase(0), hed, RamDescriptions_GFLAGS)
 
         'indicate the  Ram Mode Flags settings
-        GetRamByte(527, fbbase)
+        GetRamByte(mode, fbbase)
         hed(0) = "Mode Flags"
-        hed(1) = Hex(fbbase(0).ToString)
-        hed(2) = Hex(527).ToString
+        hed(1) = Hex(fbbase(0))
+        hed(2) = Hex(mode)
         frmRam.AddLine(hed)
         ShowByte(fbbase(0), hed, RamDescriptions_ModeFLAGS)
 
         'indicate the  Ram Mode2 Flags settings
-        GetRamByte(1070, fbbase)
-        ' 1070 and 1071 are &H42E and &H42F. Bit 5 of Mode3 is the bit ExpandRam uses to pick the
-        ' comms speed.
+        GetRamByte(Mode2, fbbase)
+        ' Bit 5 of Mode3 is the bit ExpandRam uses to pick the comms speed.
         hed(0) = "Mode2 Flags"
-        hed(1) = Hex(fbbase(0).ToString)
-        hed(2) = Hex(1070)
+        hed(1) = Hex(fbbase(0))
+        hed(2) = Hex(Mode2)
         frmRam.AddLine(hed)
         ShowByte(fbbase(0), hed, RamDescriptions_ModeFLAGS2)
 
 
         'indicate the  Ram Mode3 Flags settings
-        GetRamByte(1071, fbbase)
+        GetRamByte(Mode3, fbbase)
         hed(0) = "Mode3 Flags"
-        hed(1) = Hex(fbbase(0).ToString)
-        hed(2) = Hex(1071)
+        hed(1) = Hex(fbbase(0))
+        hed(2) = Hex(Mode3)
         frmRam.AddLine(hed)
         ShowByte(fbbase(0), hed, RamDescriptions_ModeFLAGS3)
 
         'finally fetch and display the daylogpointer from Ram
         GetRamByte(cIDBlock.DayLogPtrAddr + 1, fbbase)
         ' High byte first, then the low byte padded to two digits, so &H12 and &H05 show as "1205".
-        ptrHex = Hex(fbbase(0).ToString)
+        ptrHex = Hex(fbbase(0))
         GetRamByte(cIDBlock.DayLogPtrAddr, fbbase)
-        ptrHex = ptrHex & Hex(fbbase(0).ToString).PadLeft(2, "0"c)
+        ptrHex = ptrHex & Hex(fbbase(0)).PadLeft(2, "0"c)
         hed(0) = "DayLog Pointer"
         hed(1) = ptrHex
         hed(2) = Hex(cIDBlock.DayLogPtrAddr)

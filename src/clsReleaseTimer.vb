@@ -113,7 +113,7 @@ Public Class clsReleaseTimer
             Exit Function
         End If
 
-        If cComms.WriteData("Setting LED Indicator", &H418, LED_INDICATOR_PERIOD, eWriteOptions.Write_Only) Then
+        If cComms.WriteData("Setting LED Indicator", LED_FLASH_ADDRESS, LED_INDICATOR_PERIOD, eWriteOptions.Write_Only) Then
             cComms.GeneralError("Failed to Set Indicator LED Flashing")
             SetPopOffTimer = True
             Exit Function
