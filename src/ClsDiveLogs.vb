@@ -62,8 +62,8 @@ Public Class clsDiveLogs
         ReDim IndexBuffer(BlockSize - 1)
         CurrentIndexBlockStart = cIDBlock.TotalTagBytes - BlockSize
         Do
-            G_DownLoadMap(CurrentIndexBlockStart / BlockSize) = 2                   'Mark Index blocks in blue
-            G_DownloadMap2((CurrentIndexBlockStart / BlockSize), 0) = 2
+            G_DownLoadMap(CurrentIndexBlockStart / BlockSize) = eMemMapCodes.FastLog_Index_Block                   'Mark Index blocks in blue
+            G_DownloadMap2((CurrentIndexBlockStart / BlockSize), 0) = eMemMapCodes.FastLog_Index_Block
 
             If cComms.GetSectorBlockBinary("Reading Fastlog Index ", CurrentIndexBlockStart, _
                      CUShort(BlockSize), 1, ClsComms.eMemLocation.External, ab) Then
@@ -116,9 +116,9 @@ Public Class clsDiveLogs
             For j = j To L1
                 ' Only unmarked blocks are set to 1, so index blocks already marked 2 keep their
                 ' mark.
-                If G_DownLoadMap(j) = 0 Then
-                    G_DownLoadMap(j) = 1
-                    G_DownloadMap2(j, 0) = 1
+                If G_DownLoadMap(j) = eMemMapCodes.Blank Then
+                    G_DownLoadMap(j) = eMemMapCodes.Needs_Download
+                    G_DownloadMap2(j, 0) = eMemMapCodes.Needs_Download
                 End If
             Next
         End If

@@ -783,8 +783,8 @@ Public Class clsDeployNote
                 StartBlock = Int(D.Pointer / BlockSize)
                 EndBlock = Int((D.Pointer + D.Holding) / BlockSize)
                 For i = StartBlock To EndBlock
-                    G_DownLoadMap(i) = 1
-                    G_DownloadMap2(i, 0) = 1
+                    G_DownLoadMap(i) = eMemMapCodes.Needs_Download
+                    G_DownloadMap2(i, 0) = eMemMapCodes.Needs_Download
                 Next
             End If
         Next

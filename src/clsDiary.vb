@@ -424,8 +424,8 @@ Lookforbyte:
         End If
         'Reflect the diary memory usage onto the map, any  blocks with value 1 at present need to be erased
         For i = 0 To (((cIDBlock.DeployNoteOffset - cIDBlock.DiaryOffset) / BlockSize) - 1)
-            G_DownLoadMap(i) = 3
-            G_DownloadMap2(i, 0) = 3
+            G_DownLoadMap(i) = eMemMapCodes.Diary_Block
+            G_DownloadMap2(i, 0) = eMemMapCodes.Diary_Block
         Next
         Return False
     End Function
@@ -569,7 +569,7 @@ Lookforbyte:
             headers(5) = CStr(DaySummaries(Index2 + i).MinDepth / cLifeNote.PressureDenom - 10.13)
             ' Volts are raw * 2.5 / 2048: raw 1024 gives 1.25 V. ShowTagHealth uses the same scale
             ' for the current voltage.
-            headers(6) = CStr(DaySummaries(Index2 + i).MinVolts * 2.5F / &H800)
+            headers(6) = CStr(DaySummaries(Index2 + i).MinVolts * G_ADC_REFERENCE_VOLTAGE / &H800)
             headers(7) = CStr(DaySummaries(Index2 + i).PagesWritten)
             TotalPages += CInt(Val(headers(7)))
             DayLogForm.AddLine(headers)
@@ -730,7 +730,7 @@ Lookforbyte:
         ' The current voltage is the first little-endian word of the A2D buffer in RAM. "TBA" is
         ' shown if the read fails.
         If Not (cComms.GetSectorBlockBinary("", cIDBlock.A2DBuffAddr, SUMMARYRECORDSIZE, 1, ClsComms.eMemLocation.RamAddress, Data2)) Then
-            Line(1) = CStr((Data2(0) + (Data2(1) * &H100)) * 2.5F / &H800)
+            Line(1) = CStr((Data2(0) + (Data2(1) * &H100)) * G_ADC_REFERENCE_VOLTAGE / &H800)
         Else
             Line(1) = "TBA"
         End If

@@ -619,7 +619,7 @@ Public Class clsRam
         cRam.GetRamValue(BaseRamPointer, clsRam.FetchSize.FetchInt, ramval)
         hed(1) = ramval.ToString
         ' Battery scaling: raw 2048 shows "2.50 Volts", 1024 shows "1.25 Volts".
-        hed(2) = Format(CSng(hed(1)) * 2.5F / 2048.0F, "0.00 Volts")
+        hed(2) = Format(CSng(hed(1)) * G_ADC_REFERENCE_VOLTAGE / 2048.0F, "0.00 Volts")
         frmRamparm.AddLine(hed)
 
         For c = 1 To 20

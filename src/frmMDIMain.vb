@@ -984,9 +984,9 @@ Public Class frmMDIMain
             If cComms.TagCommsSpeed = ClsComms.eCommsSpeed.HighSpeed Then
                 ' One map row per 32768-byte block at high speed, or per 8192 bytes otherwise. A
                 ' 1,048,576-byte tag gives 32 or 128 rows, each with two columns.
-                ReDim G_DownloadMap2(cIDBlock.TotalTagBytes / 32768 - 1, 1)
+                ReDim G_DownloadMap2(cIDBlock.TotalTagBytes / G_DOWNLOAD_BLOCK_SIZE_HIGHSPEED - 1, 1)
             Else
-                ReDim G_DownloadMap2(cIDBlock.TotalTagBytes / 8192 - 1, 1)
+                ReDim G_DownloadMap2(cIDBlock.TotalTagBytes / G_DOWNLOAD_BLOCK_SIZE - 1, 1)
             End If
 
             'fill with data from Time Series
@@ -1002,13 +1002,13 @@ Public Class frmMDIMain
                     Case Is < 8
                         'download sector at a time
                         'dwnload map sectors
-                        G_DownloadMap2(cnt, 0) = eDownload.BlockSize
-                        G_DownloadMap2(cnt, 1) = eDownload.SectorsSector
+                        G_DownloadMap2(cnt, 0) = eMemMapCodes.Needs_Download
+                        G_DownloadMap2(cnt, 1) = eMemMapCodes.Block_Downloaded
                     Case Is >= 8
                         'download buffer at a time
                         'dwnload sector map
-                        G_DownloadMap2(cnt, 0) = eDownload.BufferSize
-                        G_DownloadMap2(cnt, 1) = eDownload.SectorsSector
+                        G_DownloadMap2(cnt, 0) = eMemMapCodes.Needs_Download
+                        G_DownloadMap2(cnt, 1) = eMemMapCodes.Block_Downloaded
                 End Select
                 cnt += 1
             Next

@@ -1,11 +1,4 @@
 Option Explicit On
-Imports bytes = System.Byte
-Imports doubles = System.Double
-Imports integers = System.Int32
-Imports singles = System.Single
-Imports shorts = System.Int16
-Imports strings = System.String
-Imports longs = System.Int64
 Module mdDownload
 
     'hold information about each sensors abilities
@@ -54,7 +47,7 @@ Module mdDownload
     ''' means cancel.
     ''' </summary>
     Private FastSampleLimit As Integer
-    Private Download_type As String
+    Private Download_type As eLoggingMode
     'this function downloads both the binary image and then does the CSV output.
     Public Function DownloadData(ByVal DownLoadType As eLoggingMode, ByRef DownLoadFileName As String) As Boolean
 
@@ -137,11 +130,11 @@ Module mdDownload
         ' as well as the the comms speed can change after the tag successfully calibrated
         ' we downlaod the data in 8K chunks so as to speed up data down load rates
         ' however when it comes to performing the calibration the comms rate can increate so we set the block size to 32K
-        Dim DownloadBlockSize As Integer = 8192
+        Dim DownloadBlockSize As Integer = G_DOWNLOAD_BLOCK_SIZE
         ' A block is 32768 bytes at high speed, so the same 4194304 byte tag needs only 128
         ' blocks.
         If cComms.TagCommsSpeed = ClsComms.eCommsSpeed.HighSpeed Then
-            DownloadBlockSize = 32768
+            DownloadBlockSize = G_DOWNLOAD_BLOCK_SIZE_HIGHSPEED
             ' set the comms to the high speed rate
             If cComms.SetSystemBaudRate(ClsComms.eCommsSpeed.HighSpeed) Then
                 MessageBox.Show("Problem setting high speed", "Baud rate Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -161,8 +154,8 @@ Module mdDownload
         FrmWorkingForm.UpdateProgress(1)
         ' The deploy note's block is marked as type 1, so it is read raw from the tag along with
         ' the time series data.
-        G_DownLoadMap(CInt(cIDBlock.DeployNoteOffset / DownloadBlockSize)) = 1
-        G_DownloadMap2(CInt(cIDBlock.DeployNoteOffset / DownloadBlockSize), 0) = 1
+        G_DownLoadMap(CInt(cIDBlock.DeployNoteOffset / DownloadBlockSize)) = eMemMapCodes.Needs_Download
+        G_DownloadMap2(CInt(cIDBlock.DeployNoteOffset / DownloadBlockSize), 0) = eMemMapCodes.Needs_Download
 
         ' now map the rest of the download
         If cDiary.MapDiary(DownloadBlockSize) Then
@@ -212,16 +205,16 @@ Module mdDownload
 
                     For OuterLoop = 0 To G_DownLoadMap.GetUpperBound(0)
                         Select Case G_DownloadMap2(OuterLoop, 0)
-                            Case Is = 0 ' unused or blank memory, write ones to the file save time
-                                If G_DownloadMap2(OuterLoop, 1) = 7 Then ' block already downloaded
+                            Case Is = eMemMapCodes.Blank ' unused or blank memory, write ones to the file save time
+                                If G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded Then ' block already downloaded
                                 Else
                                     FrmWorkingForm.Prompt("Downloading Block " + (OuterLoop + 1).ToString + " of " + (G_DownLoadMap.GetUpperBound(0) + 1).ToString)
                                     Bin_Writer.Write(BlankSector)
-                                    G_DownloadMap2(OuterLoop, 1) = 7
+                                    G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded
                                 End If
 
-                            Case Is = 1 ' time series data
-                                If G_DownloadMap2(OuterLoop, 1) = 7 Then ' block already downloaded
+                            Case Is = eMemMapCodes.Needs_Download ' time series data
+                                If G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded Then ' block already downloaded
                                 Else
                                     ' Returns True on failure. Blocks already flagged 7 stay
                                     ' flagged, so a later call that still has the map set skips
@@ -234,11 +227,11 @@ Module mdDownload
                                     Else
                                         FrmWorkingForm.Prompt("Downloading Block " + (OuterLoop + 1).ToString + " of " + (G_DownLoadMap.GetUpperBound(0) + 1).ToString)
                                         Bin_Writer.Write(DR)
-                                        G_DownloadMap2(OuterLoop, 1) = 7
+                                        G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded
                                     End If
                                 End If
-                            Case Is = 2 'fast log data
-                                If G_DownloadMap2(OuterLoop, 1) = 7 Then ' block already downloaded
+                            Case Is = eMemMapCodes.FastLog_Index_Block 'fast log data
+                                If G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded Then ' block already downloaded
                                 Else
                                     ' This block's content is written by cDiveLogs.BinDump and is
                                     ' not read with GetSectorBlockBinary.
@@ -249,13 +242,13 @@ Module mdDownload
                                         Return True
                                     Else
 
-                                        G_DownloadMap2(OuterLoop, 1) = 7
+                                        G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded
                                     End If
                                 End If
-                            Case Is = 3 'diary
+                            Case Is = eMemMapCodes.Diary_Block 'diary
                                 ' The diary is dumped once. The flagging below runs even when it
                                 ' was already written.
-                                If Not G_DownloadMap2(OuterLoop, 1) = 7 Then ' block already downloaded
+                                If Not G_DownloadMap2(OuterLoop, 1) = eMemMapCodes.Block_Downloaded Then ' block already downloaded
 
                                     If cDiary.BinDump(Bin_Writer) Then
                                         Bin_Writer.Close()
@@ -275,7 +268,7 @@ Module mdDownload
                                 ' next pass handles block 8. Every block before the deploy note is
                                 ' treated as covered by the diary dump.
                                 For i = 0 To OuterLoop
-                                    G_DownloadMap2(i, 1) = 7
+                                    G_DownloadMap2(i, 1) = eMemMapCodes.Block_Downloaded
                                 Next
                         End Select
 
@@ -335,10 +328,6 @@ Module mdDownload
         ' Returns True to stop the download. For non-normal modes, a valid folder gets
         ' TagID_date.bin appended to DownLoadFileName.
         Dim DateNow As String = GetNowDate()
-        Dim Download_type As eLoggingMode
-
-        Download_type = DownLoadType
-
         ' output the tag comment
         ' get a comment for the bin file
 
@@ -542,9 +531,9 @@ Module mdDownload
         HeaderName = IO.File.CreateText(CSVfile)
 
         If Not cComms.TagConnected Then
-            Download_type = CStr(OutputType)
+            Download_type = OutputType
         End If
-        If WriteFileHeader(System.IO.Path.GetDirectoryName(binfile) & "\", CInt(Download_type)) Then
+        If WriteFileHeader(System.IO.Path.GetDirectoryName(binfile) & "\", Download_type) Then
             br1.Close()
             HeaderName.Close()
             Return True
@@ -580,8 +569,8 @@ Module mdDownload
                     ' and 4320 packets. A block that fails the time checks adds nothing to
                     ' TotalPackets.
                     Block1.NoOfSamples = CInt(Block1.NoOfSamples / Block1.Rate) ' convert intervals to number of samples
-                    Block1.Packets = CInt(Int(Block1.NoOfSamples / 4))
-                    Block1.NoOfSamples = Block1.Packets * 4
+                    Block1.Packets = CInt(Int(Block1.NoOfSamples / SAMPLES_PER_PACKET))
+                    Block1.NoOfSamples = Block1.Packets * SAMPLES_PER_PACKET
                     TotalPackets = TotalPackets + Block1.Packets
                 End If
             End If
@@ -591,7 +580,7 @@ Module mdDownload
         For Each DiveBlock In DiveLogs
             ' Fast log packets also hold 4 samples each. TotalPackets only sets the progress bar
             ' limit.
-            TotalPackets = TotalPackets + CInt(DiveBlock.NoOfSamples / 4)
+            TotalPackets = TotalPackets + CInt(DiveBlock.NoOfSamples / SAMPLES_PER_PACKET)
         Next
         FrmWorkingForm.SetProgressLimit(TotalPackets)
         'getting to this point means that the file format and the number of deployment blocks should 
@@ -614,7 +603,7 @@ Module mdDownload
             ' memory pointer. Those sizes must equal the bytes their BinDump calls wrote at the
             ' start of the file, and each downloaded block must take exactly one block size in the
             ' file, or every read here lands at the wrong place.
-            For j = 0 To CInt((Block1.NoOfSamples / 4)) - 1
+            For j = 0 To CInt(Block1.NoOfSamples / SAMPLES_PER_PACKET) - 1
                 ' read the number of bytes per block enabled sensors first. read the next available bytes assigned to each sensor in turn based on the format
                 buffer = br1.ReadBytes(Block1.PaInc)
                 ' Starting one step below zero means the first enabled sensor adds its size and
@@ -633,10 +622,10 @@ Module mdDownload
                             ' Each 8-bit sample takes one byte and is multiplied by 16 to reach
                             ' the 12-bit range, so 255 becomes 4080.
                             Case Is = 8
-                                sensors(i).SampleSet(0) = CInt(buffer(0 + SampleCount) * (16)) ' make the 8 bit data fit
-                                sensors(i).SampleSet(1) = CInt(buffer(1 + SampleCount) * (16)) ' make the 8 bit data fit
-                                sensors(i).SampleSet(2) = CInt(buffer(2 + SampleCount) * (16)) ' make the 8 bit data fit
-                                sensors(i).SampleSet(3) = CInt(buffer(3 + SampleCount) * (16)) ' make the 8 bit data fit
+                                sensors(i).SampleSet(0) = buffer(0 + SampleCount) * 16 ' make the 8 bit data fit
+                                sensors(i).SampleSet(1) = buffer(1 + SampleCount) * 16 ' make the 8 bit data fit
+                                sensors(i).SampleSet(2) = buffer(2 + SampleCount) * 16 ' make the 8 bit data fit
+                                sensors(i).SampleSet(3) = buffer(3 + SampleCount) * 16 ' make the 8 bit data fit
                             ' Four 10-bit samples are packed into 5 bytes, high bits first, and
                             ' each is multiplied by 4 to reach the 12-bit range. Bytes FF C0 give
                             ' 255 * 4 + 3 = 1023 for the first sample, stored as 4092.
@@ -645,7 +634,7 @@ Module mdDownload
                                 sensors(i).SampleSet(0) = CInt((buffer(0 + SampleCount) * 4 + ((buffer(1 + SampleCount) And &HC0) / (2 ^ 6))) * 4)
                                 sensors(i).SampleSet(1) = CInt((buffer(1 + SampleCount) And &H3F) * 16 + (buffer(2 + SampleCount) And &HF0) / (2 ^ 4)) * 4
                                 sensors(i).SampleSet(2) = CInt((buffer(2 + SampleCount) And &HF) * 64 + (buffer(3 + SampleCount) And &HFC) / (2 ^ 2)) * 4
-                                sensors(i).SampleSet(3) = CInt((((buffer(3 + SampleCount) And &H3) * 256) + buffer(4 + SampleCount)) * 4)
+                                sensors(i).SampleSet(3) = (((buffer(3 + SampleCount) And &H3) * 256) + buffer(4 + SampleCount)) * 4
 
                             ' Two 12-bit samples share 3 bytes, high nibble first: bytes AB CD EF
                             ' give ABC and DEF. Four samples take 6 bytes. Any resolution other
@@ -666,7 +655,7 @@ Module mdDownload
                 For i = 0 To sensors.GetUpperBound(0)
                     ' Each packet covers 4 samples, so the next packet starts Rate * 4 seconds
                     ' later.
-                    sensors(i).TimeStamp = sensors(i).TimeStamp.AddSeconds(Block1.Rate * 4)
+                    sensors(i).TimeStamp = sensors(i).TimeStamp.AddSeconds(Block1.Rate * SAMPLES_PER_PACKET)
                 Next
                 ' In every mode except Normal, each packet is followed by 16 bytes, so the stride
                 ' is PaInc + 16. In Normal mode the stride is PaInc.
@@ -714,7 +703,7 @@ Module mdDownload
                         frac = DiveBlock1.startFOS
 
                         ' Fast log packets have no 16 byte trailer, so the stride is always PaInc.
-                        For Loop2 = 0 To CInt((DiveBlock1.NoOfSamples / 4)) - 1
+                        For Loop2 = 0 To CInt(DiveBlock1.NoOfSamples / SAMPLES_PER_PACKET) - 1
                             ' read the number of bytes per block enabled sensors first. read the next available bytes assigned to each sensor in turn based on the format
                             buffer = br1.ReadBytes(DeployBlock.PaInc)
                             SampleCount = 0 - sensors(0).BytePerSampleSet ' this picks what point the buffers start point on the next sample and needs a pre increment to work correctly. taper off data does not need this 
@@ -726,10 +715,10 @@ Module mdDownload
                                     SampleCount = SampleCount + sensors(i).BytePerSampleSet
                                     Select Case DeployBlock.Resolution
                                         Case Is = 8
-                                            sensors(i).SampleSet(0) = CInt(buffer(0 + SampleCount) * (16)) ' make the 8 bit data fit
-                                            sensors(i).SampleSet(1) = CInt(buffer(1 + SampleCount) * (16)) ' make the 8 bit data fit
-                                            sensors(i).SampleSet(2) = CInt(buffer(2 + SampleCount) * (16)) ' make the 8 bit data fit
-                                            sensors(i).SampleSet(3) = CInt(buffer(3 + SampleCount) * (16)) ' make the 8 bit data fit
+                                            sensors(i).SampleSet(0) = buffer(0 + SampleCount) * 16 ' make the 8 bit data fit
+                                            sensors(i).SampleSet(1) = buffer(1 + SampleCount) * 16 ' make the 8 bit data fit
+                                            sensors(i).SampleSet(2) = buffer(2 + SampleCount) * 16 ' make the 8 bit data fit
+                                            sensors(i).SampleSet(3) = buffer(3 + SampleCount) * 16 ' make the 8 bit data fit
                                         Case Is = 10
                                             'this is extracting a 10 bit value from the byte stream and muliplies it up to fit a 12 bit value
                                             sensors(i).SampleSet(0) = CInt((buffer(0 + SampleCount) * 4 + ((buffer(1 + SampleCount) And &HC0) / (2 ^ 6))) * 4)
@@ -942,7 +931,7 @@ Module mdDownload
                 If OutputType = eLoggingMode.Calibration Then
                     temp_result = temp_result & "0"
                 End If
-                HeaderName.WriteLine(Left(temp_result, Len(temp_result)))
+                HeaderName.WriteLine(temp_result)
                 i = i + 1
             Next
         End If
@@ -1023,7 +1012,7 @@ Module mdDownload
                 Next
                 ' Drops the trailing comma. At least one sensor must be enabled, or the length
                 ' passed to Left is negative.
-                HeaderName.WriteLine((Left(temp_result, Len(temp_result) - 1)))
+                HeaderName.WriteLine(Left(temp_result, Len(temp_result) - 1))
                 i = i + 1
             Next
         End If
@@ -1039,7 +1028,7 @@ Module mdDownload
         Dim i As Integer
         'clean up first all disabled sensor
         'activate them first to clear them.
-        For i = 0 To CInt(sensors.GetUpperBound(0))
+        For i = 0 To sensors.GetUpperBound(0)
             ' All sensors are disabled first, so nothing stays enabled from the previous block.
             sensors(i).Enabled = False
         Next

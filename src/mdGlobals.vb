@@ -296,12 +296,6 @@ Public Module mdGlobals
         Block_Downloaded = 7
     End Enum
 
-    Public Enum eDownload
-        BlockSize = eMemMapCodes.Needs_Download
-        BufferSize = eMemMapCodes.Needs_Download
-        SectorsSector = eMemMapCodes.Block_Downloaded
-    End Enum
-
     Public Enum G_BaudRates
         br115200 = 115200
     End Enum

@@ -63,13 +63,12 @@ Module mdUtils
     Public Function CloseAllForms() As Boolean
 
         Dim frm As Form
-        Dim success As Boolean
 
         For Each frm In frmMDIMain.MdiChildren
             frm.Close()
         Next
 
-        CloseAllForms = success
+        CloseAllForms = False
 
     End Function
 
@@ -163,13 +162,11 @@ Module mdUtils
         Dim day As String
         Dim month As String
         Dim year As String
-        Dim today As String
 
         day = Format(Now.Day, "00")
         month = Format(Now.Month, "00")
         year = Format(Now.Year, "0000")
-        today = day & "-" & month & "-" & year
-        GetNowDate = today
+        GetNowDate = day & "-" & month & "-" & year
 
     End Function
 
@@ -223,7 +220,6 @@ Module mdUtils
 
         Dim fd As FileStream
         Dim br As BinaryReader
-        Dim BINARY_FILE As String
 
         'Save name and path in comms object
         cComms.SourceFileName = bfn
@@ -233,8 +229,7 @@ Module mdUtils
         CloseAllForms()
         ResetAllObjects()
 
-        BINARY_FILE = bfn
-        fd = New FileStream(BINARY_FILE, FileMode.Open)
+        fd = New FileStream(bfn, FileMode.Open)
         br = New BinaryReader(fd)
         ' The first read holds only the ID block so it can be checked before the larger read
         ' below.
@@ -544,7 +539,7 @@ Module mdUtils
 
             Case eSensorType.eBattery
                 ' 2.5 V over 2048 counts; 1024 counts gives 1.25.
-                ADC2Eng = adc * 2.5F / 2048.0F
+                ADC2Eng = adc * G_ADC_REFERENCE_VOLTAGE / 2048.0F
 
             Case eSensorType.ePressure, eSensorType.eAuxPressure
                 ADC2Eng = ADC2Pressure(adc)
@@ -580,7 +575,7 @@ Module mdUtils
     End Function
 
     Function ADC2Volts(ByVal ADC As Integer) As Single
-        ADC2Volts = ADC * 2.5F / 2048.0F
+        ADC2Volts = ADC * G_ADC_REFERENCE_VOLTAGE / 2048.0F
     End Function
 
     Function ADC2Temperature(ByVal ADC As Integer) As Single
