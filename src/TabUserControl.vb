@@ -297,8 +297,6 @@ Public Class TabUserControl
         ' control: the group box list and pActiveSensors are added to and never reset.
         Dim n As Integer
         Dim w As Integer
-        Dim s(10, 1) As String
-        Dim listcounter As Integer = 0
 
         'List every sensor Groupbox based on enumeration
         SensorGroupboxPtr.Add(GroupBoxSensor1)
@@ -330,9 +328,6 @@ Public Class TabUserControl
             ' then reports them as inactive whatever their checkbox shows.
             If cLifeNote.SensorEnabled(n) = True Then
                 SensorGroupboxPtr.Item(n).Enabled = True
-                s(listcounter, 0) = cLifeNote.SensorName(n)
-                s(listcounter, 1) = CStr(n)
-                listcounter = 1
             Else
                 SensorGroupboxPtr.Item(n).Enabled = False
                 SensorGroupboxPtr.Item(n).Visible = False
@@ -618,15 +613,16 @@ Public Class TabUserControl
 
     Private Sub txtRepeatRate_TextChanged(sender As Object, e As EventArgs) Handles txtRepeatRate.TextChanged
         If txtRepeatRate.Text <> "" Then
-            ' The repeat rate is capped at 43200 minutes, which is 30 × 24 × 60, or 30 days.
+            ' The repeat rate is capped at MAX_REPEAT_RATE, 43200 minutes, which is 30 × 24 × 60, or
+            ' 30 days.
             ' Writing the cap back raises TextChanged once more, and the value then passes.
-            If CInt(txtRepeatRate.Text) > 43200 Then
+            If CInt(txtRepeatRate.Text) > MAX_REPEAT_RATE Then
                 ToolTipRepeatRate.IsBalloon = False
 
                 ToolTipRepeatRate.SetToolTip(txtRepeatRate, "")
                 ToolTipRepeatRate.ToolTipTitle = "Repeat Rate out of Range"
-                ToolTipRepeatRate.Show("Repeat Rate can not be greater than " & 43200 & " minutes (30 Days)", txtRepeatRate, txtRepeatRate.Width, txtRepeatRate.Height - 30, 3000)
-                txtRepeatRate.Text = 43200
+                ToolTipRepeatRate.Show("Repeat Rate can not be greater than " & MAX_REPEAT_RATE & " minutes (30 Days)", txtRepeatRate, txtRepeatRate.Width, txtRepeatRate.Height - 30, 3000)
+                txtRepeatRate.Text = MAX_REPEAT_RATE
 
             End If
 
@@ -636,14 +632,14 @@ Public Class TabUserControl
 
     Private Sub txtRepeatCount_TextChanged(sender As Object, e As EventArgs) Handles txtRepeatCount.TextChanged
         If txtRepeatCount.Text <> "" Then
-            ' The repeat count is capped at 1000 in the same way.
-            If CInt(txtRepeatCount.Text) > 1000 Then
+            ' The repeat count is capped at MAX_REPEAT_COUNT, 1000, in the same way.
+            If CInt(txtRepeatCount.Text) > MAX_REPEAT_COUNT Then
                 ToolTipRepeatRate.IsBalloon = False
 
                 ToolTipRepeatRate.SetToolTip(txtRepeatCount, "")
                 ToolTipRepeatRate.ToolTipTitle = "Repeat Count out of Range"
-                ToolTipRepeatRate.Show("Repeat Count can not be greater than " & 1000, txtRepeatCount, txtRepeatCount.Width, txtRepeatCount.Height - 30, 3000)
-                txtRepeatCount.Text = 1000
+                ToolTipRepeatRate.Show("Repeat Count can not be greater than " & MAX_REPEAT_COUNT, txtRepeatCount, txtRepeatCount.Width, txtRepeatCount.Height - 30, 3000)
+                txtRepeatCount.Text = MAX_REPEAT_COUNT
 
             End If
 
@@ -867,10 +863,6 @@ Public Class TabUserControl
 
     Private Sub Cal_Veri_Setup()
         Dim s As Integer
-        Dim curTab As TabUserControl
-
-        ' Resolutions below are set through this block's own control.
-        curTab = Me
 
         ' Calibration and verification fix their own schedule. Repeat and fast-rate setup are
         ' locked, and blocks cannot be added, removed or stepped through.
@@ -890,7 +882,7 @@ Public Class TabUserControl
                 ' are shown, with names from G_SensorInfo, checked and fixed at 12 bit.
                 If cLifeNote.SensorEnabled(s) = True Then
                     SensorChkboxPtr.Item(s).Checked = False
-                    curTab.SetResolution(s, 12)
+                    SetResolution(s, 12)
                     SensorGroupboxPtr.Item(s).Visible = False
                     SensorGroupboxPtr.Item(s).Enabled = False
                 End If
@@ -947,7 +939,6 @@ Public Class TabUserControl
             Dim t1 As DateTime
             Dim t2 As DateTime
 
-            t1 = Now
             ' start at 08:00
             t2 = New DateTime(2016, 8, 12, 8, 0, 0)
 
@@ -994,7 +985,7 @@ Public Class TabUserControl
                     ' Leaving cal or verification mode turns every LifeNote sensor back on at 12
                     ' bit, whatever was set before.
                     SensorChkboxPtr.Item(s).Checked = True
-                    curTab.SetResolution(s, 12)
+                    SetResolution(s, 12)
                     SensorChkboxPtr.Item(s).Enabled = True
                     SensorRadBtn12Ptr.Item(s).Enabled = True
                     SensorRadBtn10Ptr.Item(s).Enabled = True
@@ -1057,8 +1048,6 @@ Public Class TabUserControl
             ' sampling rate: 1 s
 
             ' start
-            t1 = Now
-
             DTPickerStartDate.Value = Now
 
             'start time is = current time + lazy erase

@@ -40,7 +40,7 @@ Public Class frmMDIMain
             ' number. Non-numeric text throws on the comparison and lands in the Catch, also
             ' giving User mode.
             Dim strState As String = GetSetting(My.Application.Info.AssemblyName, "OpMode", "License", "0")
-            Select Case strState.ToString
+            Select Case strState
                 Case mdGlobals.eHostVersion.EngineeringMode
                     mdGlobals.G_HostMode = mdGlobals.eHostVersion.EngineeringMode
                     ProductionToolsToolStripMenuItem.Visible = True
@@ -177,7 +177,7 @@ Public Class frmMDIMain
         ' uses the system culture.
         mdGlobals.cComms.Initialise_Comms()
 
-        mdGlobals.DiveTerminationPercentage = 3
+        mdGlobals.DiveTerminationPercentage = DEFAULTTERMINATIONPERCENTAGE
         mdGlobals.Default_Termination_Percentage = True
         Show_HideMenu(My.Settings.MenuBar)
 
@@ -333,9 +333,7 @@ Public Class frmMDIMain
                                                                           AirTestDownload.Click, CalibrationDownload.Click, VerificationDownload.Click, DownloadTagData.Click,
                                                                           lblDownload.Click, Panel_Download.Click
         Dim LoggingMode As eLoggingMode
-        Dim ToolStripMenuItem As ToolStripMenuItem
         Dim FileP As String
-        Dim SourceDirectory As String
 
         If Not cComms.TagConnected Then
             G_msgboxrslt = InformationMessage("Tag must be connected in order to download data")
@@ -352,7 +350,6 @@ Public Class frmMDIMain
             Case "Calibration Download"
                 LoggingMode = eLoggingMode.Calibration
             Case "Verification Download"
-                ToolStripMenuItem = CType(sender, ToolStripMenuItem)
                 LoggingMode = eLoggingMode.Verification
             Case Else
                 LoggingMode = eLoggingMode.Normal
@@ -498,8 +495,8 @@ Public Class frmMDIMain
                 rslt = MsgBoxResult.Yes
             End If
             If rslt = MsgBoxResult.Yes Then
-                If Not cComms.WriteData("Setting Tag to Deep Sleep", &H432, &H55, eWriteOptions.Write_Validate) Then
-                    If Not cComms.WriteData("Setting Tag to Deep Sleep", &H433, &HAA, eWriteOptions.Write_Validate) Then
+                If Not cComms.WriteData("Setting Tag to Deep Sleep", G_LPM4_PW1, G_DOZE_1, eWriteOptions.Write_Validate) Then
+                    If Not cComms.WriteData("Setting Tag to Deep Sleep", G_LPM4_PW2, G_DOZE_2, eWriteOptions.Write_Validate) Then
 
                         If Not G_HostMode = eHostVersion.ProductionMode Then
                             MsgBox("Deep sleep selected, remove tag from interface to activate")
@@ -596,7 +593,7 @@ Public Class frmMDIMain
             Dim x As New OpenFileDialog
             x.Filter = "Binary files (.bin)|*.bin"
             x.Title = "Select File for conversion"
-            x.InitialDirectory = GetLastFolder.ToString
+            x.InitialDirectory = GetLastFolder
             If x.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
             OpenBinaryFile(x.FileName, False)
@@ -748,7 +745,7 @@ Public Class frmMDIMain
 
     Private Sub mnuSetGoodRamFlag_Click(sender As Object, e As EventArgs) Handles mnuSetGoodRamFlag.Click
         ' Writes a single byte without read-back validation.
-        cComms.WriteData("", &H20E, &HA0, eWriteOptions.Write_Only)
+        cComms.WriteData("", Gflags, &HA0, eWriteOptions.Write_Only)
     End Sub
 
     Private Sub MemoryUsedByRegimeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MemoryUsedByRegimeToolStripMenuItem.Click
@@ -812,14 +809,14 @@ Public Class frmMDIMain
             DaysSinceDatum = CType((dtpTime - G_DatumDate).Days, UInt16)
         End With
 
-        cComms.WriteData("Setting the tags clock", &H207, sec, eWriteOptions.Write_Only)
+        cComms.WriteData("Setting the tags clock", eTagFixedRam.TAGSECS, sec, eWriteOptions.Write_Only)
         ' 570 splits into high byte MinutesHigh = 2 and low byte 58 (2 x 256 + 58), written to
         ' &H20A and &H20B. Seconds are written without read-back; minutes and days are validated.
         MinutesHigh = CType(Math.Floor(MinutesLeft / 256), UInt16)
         MinutesLeft -= MinutesHigh * 256
-        cComms.WriteData("Setting the tags clock", &H20A, MinutesLeft, eWriteOptions.Write_Validate)
-        cComms.WriteData("Setting the tags clock", &H20B, MinutesHigh, eWriteOptions.Write_Validate)
-        cComms.WriteData("Setting the tags clock", &H20C, DaysSinceDatum, eWriteOptions.Write_Validate)
+        cComms.WriteData("Setting the tags clock", eTagFixedRam.TAGTOD, MinutesLeft, eWriteOptions.Write_Validate)
+        cComms.WriteData("Setting the tags clock", eTagFixedRam.TAGTOD + 1, MinutesHigh, eWriteOptions.Write_Validate)
+        cComms.WriteData("Setting the tags clock", eTagFixedRam.TAGDOC, DaysSinceDatum, eWriteOptions.Write_Validate)
 
         pClockset = True
         cDiary.WriteDiaryEntry(eDiaryType.eClockSetTime, "Diary update for Clock Set failed")
@@ -963,7 +960,7 @@ Public Class frmMDIMain
         Dim RemainingBytes As Integer
 
         RemainingBytes = FileSize
-        Dim HeaderSize As New Integer
+        Dim HeaderSize As Integer
         HeaderSize += cIDBlock.Size
         HeaderSize += cIDBlock.RamSize
         HeaderSize += cLifeNote.Size
@@ -1086,7 +1083,6 @@ Public Class frmMDIMain
         myGenList.Hide()
 
         If PageNo = cIDBlock.DeployNoteOffset And ShowDecoded Then
-            Dim cnt As Integer = (pBuffer(0) + pBuffer(1) * 256)
             myGenList.Tag = "DEPLOYNOTEVIEW"
             myGenList.Text = "Retrieved Deployment Notebook Data"
             ' Header layout: 6 fixed columns, one per sensor, then Flags and Resolution, plus
