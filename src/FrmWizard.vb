@@ -188,7 +188,7 @@ Public Class frmWizard
         Using Reader As New System.IO.StreamReader(FileName)
             in_buff = Reader.ReadLine
             ' The header must match, character for character, the first line WriteDPL writes.
-            If in_buff <> "DPL Version:8" Then
+            If in_buff <> "DPL Version:" & G_DPLVERSIONNUMBER Then
                 MsgBox(in_buff & " file is not compatible with this version of host..", vbExclamation)
                 CancelDeployment(Me.Tag.ToString)
                 Exit Sub
@@ -337,7 +337,7 @@ Public Class frmWizard
                 ' The last line read is the "G Corrected" line WriteDPL writes after the blocks.
                 ' It is applied only for G7 and G7 pDST tags when the setting is on.
                 If DPL_Array(LineCount - 1, 0).Contains("G Corrected") Then
-                    cDeploynote.AccelCorrection = (IIf(DPL_Array(LineCount - 1, 1).Contains("True"), True, False))
+                    cDeploynote.AccelCorrection = DPL_Array(LineCount - 1, 1).Contains("True")
                     frmMissionParameters.ChkAccelCorrection.Checked = cDeploynote.AccelCorrection
                 End If
 
@@ -521,7 +521,7 @@ Public Class frmWizard
         Dim i As Integer
         Using DataFile As New System.IO.StreamWriter(Fname)
             With DataFile
-                .WriteLine("DPL Version:8")
+                .WriteLine("DPL Version:" & G_DPLVERSIONNUMBER)
                 .WriteLine("Comment:" & InputBox("Enter a comment to describe the deployment regime being saved", "Deployment Comment"))
                 .Write("Tag Signature:")
                 For i = 0 To UBound(G_TagSignature)

@@ -310,7 +310,7 @@ Public Class clsDeployNote
             strLine(4) = vbNullString
             G.AddLine(strLine)
 
-            If cLifeNote.AccelType = 12 Then
+            If cLifeNote.AccelType = eAccelType.TwoBytesPerAxisMode Then
                 ' A fresh 14-element array drops everything left from the earlier rows.
                 strLine = Nothing
                 ReDim strLine(13)
@@ -403,7 +403,7 @@ Public Class clsDeployNote
             fn.WriteLine("Dive Termination Percentage = " & (pShallowDepthPercent / 2) & "%")
             fn.WriteLine("Dive Termination Depth = " & (pShallowDepthPercent / 200 * cLifeNote.PressureRange * 10) & "m")
         End If
-        If cLifeNote.AccelType = 12 Then
+        If cLifeNote.AccelType = eAccelType.TwoBytesPerAxisMode Then
             fn.WriteLine("Gee range selected = " & (2 ^ ((pGRange / 16) + 1)).ToString & "g")
             fn.WriteLine("Acceleromter correction = " & IIf(cDeploynote.AccelCorrection, "Enabled", "Disabled"))
             fn.WriteLine("Gyro range selected = " & (250 * 2 ^ (pGyroRange / 4)).ToString & "°/s")
@@ -440,7 +440,7 @@ Public Class clsDeployNote
         DeployTag = False
 
         With frmMDIMain
-            Select Case cComms.WriteData("Clearing Flags", &H20E, CUShort(0), eWriteOptions.Write_Only)
+            Select Case cComms.WriteData("Clearing Flags", Gflags, CUShort(0), eWriteOptions.Write_Only)
                 Case True : cR.RamSetError("Deployment failed, Tag still running") : Return False
             End Select
 
@@ -448,7 +448,7 @@ Public Class clsDeployNote
             If cIDBlock.LazyErase = True Then If cComms.SendcmdBinary(ClsComms.eTagCommands.SPECIAL, 216, 1, ClsComms.eMemLocation.External, ClsComms.CommsType.SendingData) Then cComms.GeneralError("Erasing of first memory sector not completed") : Return False
             If cComms.WriteData("", cIDBlock.DeployNoteOffset, CUShort(DeployData.Length), 1, ClsComms.eMemLocation.External, DeployData) Then cComms.GeneralError("Deployment Data not written to tag") : Return False
             tmpData = Cal_Mode Or &H8
-            If cComms.WriteData("", &H20F, CUShort(tmpData), eWriteOptions.Write_Validate) Then cR.RamSetError("Deployment failed, Tag may not be in correct mode") : Return False
+            If cComms.WriteData("", mode, CUShort(tmpData), eWriteOptions.Write_Validate) Then cR.RamSetError("Deployment failed, Tag may not be in correct mode") : Return False
             Normal()
             Return True
         End With
@@ -463,7 +463,7 @@ Public Class clsDeployNote
         'Routine to deploy the tag
         InitiateLogging = False
 
-        If cComms.WriteData("", &H20E, CUShort(&H80), eWriteOptions.Write_Only) Then cRam.RamSetError("Deployment failed. Tag Not started!") : Exit Function
+        If cComms.WriteData("", Gflags, CUShort(&H80), eWriteOptions.Write_Only) Then cRam.RamSetError("Deployment failed. Tag Not started!") : Exit Function
 
         'Lazy erase needs to be stopped under certain conditions
         If StopLazyErase = True Then
@@ -514,7 +514,7 @@ Public Class clsDeployNote
         pVirginTag = False
         ' Valid counts are 1 to 10. In engineering mode execution continues into expansion
         ' whichever answer is given; only VirginTag differs.
-        If pDeployNoteBlocks < 1 Or pDeployNoteBlocks > 10 Then
+        If pDeployNoteBlocks < 1 Or pDeployNoteBlocks > MAX_BLOCKS Then
             If G_HostMode = eHostVersion.EngineeringMode Then
                 If MsgBox("Invalid number blocks in deployment, tag corrupted!" & vbNewLine & "Open as virgin Tag?", vbYesNo) = vbYes Then 'That data is invalid so assume a deployt note never existed
                     pVirginTag = True
@@ -529,7 +529,7 @@ Public Class clsDeployNote
         Dim localSize As Integer
         'Get the size used by the deployment blocks
         ' At most ten records fit the note, whatever a corrupt count says.
-        For i = 0 To Math.Min(pDeployNoteBlocks, 10) - 1
+        For i = 0 To Math.Min(pDeployNoteBlocks, MAX_BLOCKS) - 1
             ' Bytes 24 and 25 of record i are that block's RepeatCount (records start after the
             ' 2-byte count). A count of 3 adds 3 blocks, and a count of 0 still adds 1 for the
             ' block itself.
@@ -587,9 +587,9 @@ Public Class clsDeployNote
                 ' covered. Active sensors = PaInc*8 / (4*resolution): PaInc 15 at 10 bits gives
                 ' 120/40 = 3.
                 Select Case tmpDeploymentBlock.Flags And RESMASK
-                    Case RES10BIT : tmpDeploymentBlock.Resolution = 10 : tmpDeploymentBlock.BlocksActiveSensors = CInt((CInt(tmpDeploymentBlock.PaInc) * 8) / (SAMPLES_PER_PACKET * tmpDeploymentBlock.Resolution))
-                    Case RES12BIT : tmpDeploymentBlock.Resolution = 12 : tmpDeploymentBlock.BlocksActiveSensors = CInt((CInt(tmpDeploymentBlock.PaInc) * 8) / (SAMPLES_PER_PACKET * tmpDeploymentBlock.Resolution))
-                    Case RES8BIT : tmpDeploymentBlock.Resolution = 8 : tmpDeploymentBlock.BlocksActiveSensors = CInt((CInt(tmpDeploymentBlock.PaInc) * 8) / (SAMPLES_PER_PACKET * tmpDeploymentBlock.Resolution))
+                    Case RES10BIT : tmpDeploymentBlock.Resolution = 10 : tmpDeploymentBlock.BlocksActiveSensors = CInt((tmpDeploymentBlock.PaInc * 8) / (SAMPLES_PER_PACKET * tmpDeploymentBlock.Resolution))
+                    Case RES12BIT : tmpDeploymentBlock.Resolution = 12 : tmpDeploymentBlock.BlocksActiveSensors = CInt((tmpDeploymentBlock.PaInc * 8) / (SAMPLES_PER_PACKET * tmpDeploymentBlock.Resolution))
+                    Case RES8BIT : tmpDeploymentBlock.Resolution = 8 : tmpDeploymentBlock.BlocksActiveSensors = CInt((tmpDeploymentBlock.PaInc * 8) / (SAMPLES_PER_PACKET * tmpDeploymentBlock.Resolution))
                     Case RESSPECIAL : tmpDeploymentBlock.Resolution = 0 : tmpDeploymentBlock.BlocksActiveSensors = 1
                 End Select
                 tmpDeploymentBlock.PreTrigBytes = pDeployNoteData(j + 19)
@@ -609,8 +609,6 @@ Public Class clsDeployNote
                     ' A RepeatCount of 1 adds no copies. j is reused as the loop counter here,
                     ' which is safe only because it is reassigned at the top of each outer pass.
                     For j = 1 To tmpDeploymentBlock.RepeatCount - 1
-                        tmpDeploymentBlockExtra = Nothing
-                        tmpDeploymentBlockExtra = New DeploymentBlock
                         tmpDeploymentBlockExtra = Deploymentblocks(Deploymentblocks.Count - 1).Clone
                         With Deploymentblocks(Deploymentblocks.Count - 1)
                             ' Each copy is shifted from the previous entry in the list, not from
@@ -668,7 +666,7 @@ Public Class clsDeployNote
             pShallowDepthADC = pDeployNoteData(248) + (pDeployNoteData(249) * 256)
             pShallowCount = pDeployNoteData(250) + (pDeployNoteData(251) * 256)
             'To express the shallow depth percentage as an integer, divide by 2. (payload software divideds by 2 to fit inti one byte)
-            pShallowDepthPercent = pDeployNoteData(244) - Math.Abs(-10)
+            pShallowDepthPercent = pDeployNoteData(244) - Math.Abs(TERMINATION_PERCENT_MIN)
 
             'Capture the FastLog pointer
             If pDeployNoteData(255) < 128 Then

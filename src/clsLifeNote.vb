@@ -234,7 +234,7 @@ Public Class clsLifeNote
         ' record must be read or created before it is written.
         pLifeNotesize = LIFENOTE_SIZE
         ''Establish accelerometer type
-        pAcceltype = 0
+        pAcceltype = eAccelType.NotEnabled
         ' This reads the shared cLifeNote instance, not this one, and stops at the first enabled
         ' accelerometer axis: standby axes give 8, GEE axes give 12, and with neither the type
         ' stays 0.
@@ -242,12 +242,12 @@ Public Class clsLifeNote
             Select Case cLifeNote(x)
                 Case eSensorType.eXaxis8bit, eSensorType.eYaxis8bit, eSensorType.eZaxis8bit
                     If cLifeNote.SensorEnabled(x) Then
-                        pAcceltype = 8
+                        pAcceltype = eAccelType.OneBytePerAxisMode
                         Exit For
                     End If
                 Case eSensorType.eXaxis12bit, eSensorType.eYaxis12bit, eSensorType.eZaxis12bit
                     If cLifeNote.SensorEnabled(x) = True Then
-                        pAcceltype = 12
+                        pAcceltype = eAccelType.TwoBytesPerAxisMode
                         Exit For
                     End If
             End Select

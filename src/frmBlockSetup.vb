@@ -69,10 +69,10 @@ Public Class frmBlockSetup
         BlocksTabControl.TabPages(0).Text = "Block 1"
 
 
-        If CType(BlocksTabControl.TabPages(0).Controls.Item(0), TabUserControl).Active_Sensors >= 5 Then
-            BlocksTabControl.Width = CType(BlocksTabControl.TabPages(0).Controls.Item(0), TabUserControl).GroupBoxSensors.Right + 60
+        If tb.Active_Sensors >= 5 Then
+            BlocksTabControl.Width = tb.GroupBoxSensors.Right + 60
         Else
-            BlocksTabControl.Width = CType(BlocksTabControl.TabPages(0).Controls.Item(0), TabUserControl).GroupBoxMemUsage.Right + 60
+            BlocksTabControl.Width = tb.GroupBoxMemUsage.Right + 60
         End If
 
         Me.ClientSize = New Size(BlocksTabControl.Width + (5 * BlocksTabControl.Left), Me.ClientSize.Height)
@@ -228,7 +228,6 @@ Public Class frmBlockSetup
 
         ' Shifts later blocks down one place before shrinking, so DataBlocks and tab indexes stay
         ' aligned.
-        X = CurrentSet
         For X = CurrentSet To UBound(DataBlocks) - 1
             DataBlocks(X) = DataBlocks(X + 1)
         Next
@@ -517,8 +516,8 @@ Public Class frmBlockSetup
                 TmpStopDate = DateAdd("d", missionblocks(I).StopDOC, G_DatumDate)
                 ' Minutes divided by 1440 give a fraction of a day, so only the time part is
                 ' meaningful. For example, 510 gives 08:30:00.
-                TmpStartTime = DateTime.FromOADate(CDbl(missionblocks(I).StartTime.ToString) / 1440)
-                TmpStopTime = DateTime.FromOADate(CDbl(missionblocks(I).StopTime.ToString) / 1440)
+                TmpStartTime = DateTime.FromOADate(missionblocks(I).StartTime / 1440)
+                TmpStopTime = DateTime.FromOADate(missionblocks(I).StopTime / 1440)
 
                 blocklist(0) = (I + 1).ToString
                 blocklist(1) = tmpDate.ToString("dd/MM/yyyy")
@@ -556,7 +555,7 @@ Public Class frmBlockSetup
 
                 FgenList.AddLine(blocklist)
                 If missionblocks(I).FlagError Then
-                    If missionblocks(I).FlagError Then FgenList.SetItemColour(-(I + 1), Color.Red)
+                    FgenList.SetItemColour(-(I + 1), Color.Red)
                 End If
             Next
 
@@ -770,7 +769,7 @@ Public Class frmBlockSetup
             .Samples = Int((.BlockPeriod * 60) / .Rate)
 
             ' At least one full packet of four samples is required.
-            If .Samples < 4 Then
+            If .Samples < SAMPLES_PER_PACKET Then
                 MsgBox("Minimum number of samples per Block must 4" & ControlChars.NewLine & "Please increase your deployment length or reduce your sample rate")
                 Call Normal()
                 Return True
@@ -778,7 +777,7 @@ Public Class frmBlockSetup
 
             ' Samples are stored four per packet, and any remainder is dropped. For example, 722
             ' samples give 180 packets, and only 720 samples are sized.
-            .packets = Int(.Samples / 4)
+            .packets = Int(.Samples / SAMPLES_PER_PACKET)
             .Size = 0
             .Sensors = 0
             Stot = 0
@@ -793,7 +792,7 @@ Public Class frmBlockSetup
 
                     ' Bytes for this sensor are samples kept times bits per sample over 8. For
                     ' example, 180 packets at 12 bit gives 180*4*12/8 = 1080 bytes.
-                    .Size = .Size + (.packets * 4 * .Resolution(I)) / 8
+                    .Size = .Size + (.packets * SAMPLES_PER_PACKET * .Resolution(I)) / 8
 
                 Else : .Sensors = .Sensors And Not (Math.Pow(2, I))
                     .Resolution(I) = 0

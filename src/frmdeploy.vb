@@ -59,16 +59,16 @@ Public Class frmdeploy
                     Select Case DataBlocks(BlockCnt).Resolution(CyclesCnt)
                         Case 12
                             fsamp(0).Sensors = fsamp(0).Sensors Or Math.Pow(2, CyclesCnt)
-                            fsamp(0).Pointer += DataBlocks(BlockCnt).packets * 6
-                            fsamp(0).PaInc += 6
+                            fsamp(0).Pointer += DataBlocks(BlockCnt).packets * BYTES_PER_PACKET_12BIT
+                            fsamp(0).PaInc += BYTES_PER_PACKET_12BIT
                         Case 10
                             fsamp(1).Sensors = fsamp(1).Sensors Or Math.Pow(2, CyclesCnt)
-                            fsamp(1).Pointer += DataBlocks(BlockCnt).packets * 5
-                            fsamp(1).PaInc += 5
+                            fsamp(1).Pointer += DataBlocks(BlockCnt).packets * BYTES_PER_PACKET_10BIT
+                            fsamp(1).PaInc += BYTES_PER_PACKET_10BIT
                         Case 8
                             fsamp(2).Sensors = fsamp(2).Sensors Or Math.Pow(2, CyclesCnt)
-                            fsamp(2).Pointer += DataBlocks(BlockCnt).packets * 4
-                            fsamp(2).PaInc += 4
+                            fsamp(2).Pointer += DataBlocks(BlockCnt).packets * BYTES_PER_PACKET_8BIT
+                            fsamp(2).PaInc += BYTES_PER_PACKET_8BIT
                     End Select
                 End If
             Next CyclesCnt
@@ -128,7 +128,7 @@ Public Class frmdeploy
         SizeForm()
 
         '0xFA has run out, so need to terminate here
-        If UBound(deployblocks) > 9 Then
+        If UBound(deployblocks) > MAX_BLOCKS - 1 Then
             ' More than ten DSPB entries (UBound above 9) cannot be deployed, so Deploy is hidden
             ' and disabled.
             MsgBox("Too many deployment blocks have been created, check multi resolution blocks", vbOKOnly)
@@ -228,9 +228,9 @@ Public Class frmdeploy
         ' SensorNo is the 1-based display position, and SensorCnt is the 0-based bit in Sensors.
         For SensorCnt = 0 To cIDBlock.NoOfSensors - 1
             If (ExamineBit(deployblocks(BlockNo).Sensors, SensorCnt)) Then
-                DirectCast(SummaryTabControl.TabPages(BlockNo).Controls(0), UDeploySummary).SetSensor(SensorNo, SensorCnt, True)
+                DeployTab.SetSensor(SensorNo, SensorCnt, True)
             Else
-                DirectCast(SummaryTabControl.TabPages(BlockNo).Controls(0), UDeploySummary).SetSensor(SensorNo, SensorCnt, False)
+                DeployTab.SetSensor(SensorNo, SensorCnt, False)
             End If
             SensorNo += 1
         Next
@@ -396,16 +396,16 @@ Public Class frmdeploy
             Else
 
 
-                If cComms.GetSectorBlockBinary("", 526, 1, 1, ClsComms.eMemLocation.Internal, tmpbyte) Then
+                If cComms.GetSectorBlockBinary("", Gflags, 1, 1, ClsComms.eMemLocation.Internal, tmpbyte) Then
                     MsgBox("Failed to read tags pressure, please try again")
                     Me.Enabled = True
                     Exit Sub
                 End If
-                ' Clears bits 5 and 7 (160) and sets bit 0 of the byte at 526 before the pressure
+                ' Clears bits 5 and 7 (160) and sets bit 0 of the byte at Gflags before the pressure
                 ' reading.
                 tmpbyte(0) = tmpbyte(0) And Not 160
                 tmpbyte(0) = tmpbyte(0) Or 1
-                If cComms.WriteData("Clearing flags", 526, tmpbyte(0), mdGlobals.eWriteOptions.Write_Only) Then
+                If cComms.WriteData("Clearing flags", Gflags, tmpbyte(0), mdGlobals.eWriteOptions.Write_Only) Then
                     MsgBox("Failed to read tags pressure, please try again")
                     Me.Enabled = True
                     Exit Sub
@@ -460,7 +460,6 @@ Public Class frmdeploy
 
                 Deploydata((loop1 * cDeploynote.DSPB_SIZE) + 17) = deployblocks(loop1).Sensors
 
-                deployblocks(loop1).Flags = deployblocks(loop1).Flags
                 Deploydata((loop1 * cDeploynote.DSPB_SIZE) + 18) = deployblocks(loop1).Flags
                 ' This is the largest multiple of PaInc within 512, minus 257. PaInc 12 gives 42 *
                 ' 12 - 257 = 247, and PaInc 4 gives 512 - 257 = 255.
@@ -489,8 +488,8 @@ Public Class frmdeploy
             Deploydata(243) = cDeploynote.GRange + cDeploynote.GyroRange
             If InhibitDivedata Then Deploydata(243) = Deploydata(243) Or &H80
             If LogWetDry Then Deploydata(243) = Deploydata(243) Or &H40
-            ' Math.Abs(-10) is 10, so a 20 percent setting stores 30.
-            Deploydata(244) = DiveTerminationPercentage + Math.Abs(-10)
+            ' Math.Abs(TERMINATION_PERCENT_MIN) is 10, so a 20 percent setting stores 30.
+            Deploydata(244) = DiveTerminationPercentage + Math.Abs(TERMINATION_PERCENT_MIN)
             Deploydata(242) = IIf(cDeploynote.AccelCorrection, 1, 0)
             Deploydata(246) = 252
             ' Int(8.984375) is 8, and Int(10 / 512) below is 0.
