@@ -351,7 +351,7 @@ Public Class clsDiveLogs
         Dim NewStartSeen As Boolean = True
         Dim CurrentBlockNo As Integer
         Dim k As Integer
-        If cIDBlock.FirmwareVersionNo >= 3.6F And _
+        If cIDBlock.FirmwareVersionNo >= WETDRY_VERSION And _
             (cDeploynote.WetDryLogged Or G_HostMode = eHostVersion.EngineeringMode) Then
             CSV_File.WriteLine("Table of Wet Times follows")
             For k = 0 To DiveList.Count - 1

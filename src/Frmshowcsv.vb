@@ -23,8 +23,7 @@ Public Class frmShowCsv
 
         rtbFileWindow.LoadFile(fn, ft)
 
-        ' Returns False, which is the same value as FN_PASS in mdGlobals.
-        Return False
+        Return FN_PASS
 
     End Function
 

@@ -90,7 +90,7 @@ Public Class UDeploySummary
         '
         If cLifeNote.TagMode() = eTagMode.Fast_Logging Then
             If Default_Termination_Percentage Then
-                DiveTerminationPercentage = 3
+                DiveTerminationPercentage = DEFAULTTERMINATIONPERCENTAGE
                 ' Showing the summary writes this default back into cDeploynote, so loading the
                 ' panel changes the deployment setting. DiveTerminationPercentage is in
                 ' half-percent steps: with 3 and a PressureRange of 100, the depth is 3 / 200 *
@@ -134,7 +134,7 @@ Public Class UDeploySummary
         '
         With lblGyroRange
             ' Below firmware 3.9, N/A is shown whatever GyroRange holds.
-            If cIDBlock.FirmwareVersionNo >= 3.9F Then
+            If cIDBlock.FirmwareVersionNo >= GYRO_VERSION Then
                 ' GyroRange is a multiple of 4, and each step doubles the rate: 0 gives 250, 4
                 ' gives 500, 8 gives 1000 and 12 gives 2000 °/s.
                 .Text = (250 * (2 ^ (cDeploynote.GyroRange / 4))) & "°/s" & vbNewLine & vbNewLine
@@ -151,7 +151,7 @@ Public Class UDeploySummary
         '
         ' ********************************************************************************************************************************
         '
-        If cIDBlock.FirmwareVersionNo >= 3.6F Then           ' Only show wet / dry if we can - could be edited to see if the logging rate = tag is in SM_SUB_TAGMODE_FAST_LOGGING_MODE
+        If cIDBlock.FirmwareVersionNo >= WETDRY_VERSION Then           ' Only show wet / dry if we can - could be edited to see if the logging rate = tag is in SM_SUB_TAGMODE_FAST_LOGGING_MODE
             If cLifeNote.TagMode = eTagMode.Fast_Logging Then
                 If LogWetDry Then               ' Only logs if the tag is capable
                     lblWetDryLogging.Text = "are active" & vbNewLine

@@ -32,8 +32,8 @@ Public Class frmClockSet
         MyTimer.Start()
 
         ' This is the auto-close countdown in timer ticks of 1000 ms, so about 10 seconds. User
-        ' actions reset it to 10.
-        InfoDelay = 10
+        ' actions reset it to INFODELAYTIME.
+        InfoDelay = INFODELAYTIME
 
         dtpManualTime.Enabled = False
         dtpManualTime.Visible = False
@@ -60,7 +60,7 @@ Public Class frmClockSet
     End Sub
 
     Private Sub chkManual_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkManual.CheckedChanged
-        InfoDelay = 10
+        InfoDelay = INFODELAYTIME
         If DirectCast(sender, CheckBox).Checked Then
             sLastDispVal = lblPCTime.Text
             lblPCTime.Text = "Manual Time"
@@ -129,7 +129,7 @@ Public Class frmClockSet
 
         ' The countdown is reset so the form does not close during the wait below, which lasts at
         ' most about 5 seconds.
-        InfoDelay = 10
+        InfoDelay = INFODELAYTIME
         oForm = New frmMbox("Please ensure that you are using an accurate time standard, do you wish to continue?")
 
         If Not MBox_Check Then
@@ -163,7 +163,7 @@ Public Class frmClockSet
 
     Private Sub dtpManualTime_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpManualTime.ValueChanged
         ' Any edit to the manual time restarts the 10-second countdown.
-        InfoDelay = 10
+        InfoDelay = INFODELAYTIME
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

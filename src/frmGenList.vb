@@ -211,7 +211,7 @@ Public Class frmGenList
                             Else
                                 msgString += "Lazy Erase not needed" & vbCrLf
                             End If
-                            If cIDBlock.PressureSensorType = 0 Then
+                            If cIDBlock.PressureSensorType = ePressureSensorType.eAnalogue Then
                                 msgString += "Analogue Pressure Sensor" & vbCrLf
                             Else
                                 msgString += "Digital Pressure Sensor" & vbCrLf

@@ -2,8 +2,6 @@ Public Class frmMissionParameters
     Private pTermDepth As Single
     Private pTermPercent As Integer
     Private pDefault As Boolean
-    Const TERMINATION_PERCENT_MAX = 200
-    Const TERMINATION_PERCENT_MIN = -10
 
     Public Sub New()
         InitializeComponent()
@@ -56,7 +54,7 @@ Public Class frmMissionParameters
         End If
         ' Wet/dry logging needs firmware 3.6 or later as well as Fast_Logging. The inhibit box
         ' stays off until wet/dry is ticked.
-        If cIDBlock.FirmwareVersionNo >= 3.6F Then
+        If cIDBlock.FirmwareVersionNo >= WETDRY_VERSION Then
             If cLifeNote.TagMode = eTagMode.Fast_Logging Then
 
                 fmeDiveData.Enabled = True
@@ -124,7 +122,7 @@ Public Class frmMissionParameters
 
 
                 ' The gyro range is selectable only from firmware 3.9.
-                If cIDBlock.FirmwareVersionNo >= 3.9F Then
+                If cIDBlock.FirmwareVersionNo >= GYRO_VERSION Then
                     cmbGyroRange.Enabled = True
                     lblGyroRange.Enabled = True
                     lblGyroRange.BackColor = Color.White
@@ -144,9 +142,6 @@ Public Class frmMissionParameters
         Panel1.Left = (Me.ClientRectangle.Width - Panel1.Width) / 2
         lblDeploymentProgress.Left = Panel1.Left
 
-        Panel1.Left = (Me.ClientRectangle.Width - Panel1.Width) / 2
-        lblDeploymentProgress.Left = Panel1.Left
-
     End Sub
 
     Private Sub optPreviousValue_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles optPreviousValue.CheckedChanged
@@ -161,7 +156,7 @@ Public Class frmMissionParameters
         lblCurrentsetting.Enabled = False
         udTerminationPercent.Enabled = False
         ' A value of 3 is the 1.5% default.
-        udTerminationPercent.Value = 3
+        udTerminationPercent.Value = DEFAULTTERMINATIONPERCENTAGE
         pDefault = True
         udTerminationPercent.ForeColor = Color.White
     End Sub
