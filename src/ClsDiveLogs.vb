@@ -144,10 +144,9 @@ Public Class clsDiveLogs
         'Must be variable length data but still has spare bits to put status data in
         'Iit also serves as the pointer to the end of the data in the block.
 
-        Dim j, k As Integer
+        Dim k As Integer
         Dim ab() As Byte
         Dim IndexBlockAddress As Integer
-        Dim BlockNo As Integer
         ReDim IndexBuffer(8191)
         ReDim ab(8191)
 

@@ -162,7 +162,6 @@ Public Class frmWizard
             Exit Sub
         End If
         Dim chgDlg As New OpenFileDialog
-        Const SPACE As String = " "
         Dim in_buff As String
         Dim FileName As String
         Dim works() As String

@@ -83,7 +83,6 @@ Public  Class clsCalTables
         Dim Columns As Integer
         Dim LineString() As String
         Dim Col As Integer
-        Dim row As Integer
         Dim tmp As Integer
         Dim width As Integer
         Dim s As Byte

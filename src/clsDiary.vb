@@ -571,7 +571,7 @@ Lookforbyte:
             ' for the current voltage.
             headers(6) = CStr(DaySummaries(Index2 + i).MinVolts * G_ADC_REFERENCE_VOLTAGE / &H800)
             headers(7) = CStr(DaySummaries(Index2 + i).PagesWritten)
-            TotalPages += CInt(Val(headers(7)))
+            TotalPages += DaySummaries(Index2 + i).PagesWritten
             DayLogForm.AddLine(headers)
         Next
         Array.Clear(headers, 0, headers.Length)
@@ -835,14 +835,13 @@ Lookforbyte:
     ''' </summary>
     Public Function DiaryPointerCheck(Optional ByVal fno As String = "") As Boolean
         'checks the Diary is the same as the pointer
-        Dim adr As Long = cIDBlock.DayLogPtrAddr
         Dim B(1) As Byte
         Dim i As Integer
         Dim data As Integer
 
         If fno = "" Then
 
-            If cComms.GetSectorBlockBinary("Retrieving daylog Pointer ", CInt(adr), 2, 1, ClsComms.eMemLocation.Internal, B) Then
+            If cComms.GetSectorBlockBinary("Retrieving daylog Pointer ", cIDBlock.DayLogPtrAddr, 2, 1, ClsComms.eMemLocation.Internal, B) Then
                 MsgBox("Failed to get diary pointer from tag")
                 Exit Function
             End If

@@ -203,7 +203,7 @@ Public Class clsIDBlock
         ' For firmware 3.7 and below, a type field of 0 with bit 0 of the hardware word set (eG6)
         ' is also read as G6Aplus.
         If tt = 0 And FirmwareVersionNo <= 3.7F Then
-            If pHardwareVersion And &H1 Then
+            If pHardwareVersion And eHardwareBits.eG6 Then
                 pTagType = eTagType.G6Aplus
             End If
         End If
@@ -297,14 +297,14 @@ Public Class clsIDBlock
         If cComms.SourceFileName = vbNullString Then
             cComms.G_Tries = 0
             While True
-                frmMDIMain.MDIStatus.Text = "Reading ID Block information from Tag. ( Attempt " & cComms.G_Tries + 1 & " of " & 5 & " )"
+                frmMDIMain.MDIStatus.Text = "Reading ID Block information from Tag. ( Attempt " & cComms.G_Tries + 1 & " of " & ClsComms.COMMS_TRIES_LIMIT & " )"
                 If cComms.SendcmdBinary(ClsComms.eTagCommands.GETID, 0, ID_BYTES, ClsComms.eMemLocation.Internal, ClsComms.CommsType.RetrievingData) = ClsComms.CommsResponse.CommsOK Then
                     Exit While
                 End If
                 ' After each failed attempt the link is recalibrated at 115200 baud and the tag is
                 ' marked disconnected before the next try.
                 cComms.G_Tries += 1
-                If cComms.G_Tries >= 5 Then
+                If cComms.G_Tries >= ClsComms.COMMS_TRIES_LIMIT Then
                     cComms.GeneralError("Some problem encountered when reading the tag's ID block")
                     cComms.TagConnected = False
                     Return (True)

@@ -120,7 +120,7 @@ Public Class clsRam
             'Calculate an estimate of 'Lazy Erase' processing time if necessary
             'Note: this is approximate because it is dependent on the lazy erase map contents
             '      (which for dumped MissionDeployed tags is probably goodram)
-            Dim cc1 As Integer, fcount As Integer, LazyEraseMapAddr As Int32
+            Dim cc1 As Integer, LazyEraseMapAddr As Int32
             ' The map address is a tag address. Subtracting RAMBASE turns it into a pRamData
             ' index.
             LazyEraseMapAddr = cIDBlock.LazyEraseMapAddr - RAMBASE
@@ -728,7 +728,6 @@ Public Class clsRam
         Dim cols As Integer
         Dim cc1 As Integer
         Dim step1 As Integer
-        Dim ln As String
         cols = 16
         ' The dump always reads 2048 bytes, so pRamData must hold at least that many or the loop
         ' throws.
@@ -780,13 +779,6 @@ Public Class clsRam
             ' The result is not checked. On failure the previously decoded time is shown.
             UpdateTagTime()
         End If
-        Dim tmp(10) As Byte
-        Dim H, S, M As Integer
-        Dim tm As Integer = cRam.TagTime
-        Dim ts As Integer = pTagSeconds
-        H = Int((1440 - tm) / 60)
-        M = (1440 - tm) Mod 60
-
         hed(0) = "Tag Time"
         hed(1) = pTagDateTime.Hour.ToString("00") & _
             ":" & pTagDateTime.Minute.ToString("00") & ":" & _

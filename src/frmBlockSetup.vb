@@ -458,8 +458,6 @@ Public Class frmBlockSetup
         Dim tmpDate As Date
         Dim TmpStartTime As Date          'Had to use 2 vars as lvWindow column 
         Dim TmpStopTime As Date          'displayed the wrong time.
-        Dim FastMsg As String
-        Dim UnConditional As Boolean
 
         Dim I As Integer
         Dim HeaderList(8) As String
