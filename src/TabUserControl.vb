@@ -290,11 +290,11 @@ Public Class TabUserControl
     ''' <summary>
     ''' Sets how many sensor options will be displayed to user (defaults to 8)
     ''' </summary>
-    ''' <param name="x"> 6 or 8 sensors</param>
+    ''' <param name="LastSensorIndex">index of the last sensor shown, so 7 shows all eight</param>
     ''' <remarks> It would be more neat to make first the SetSensorSuite function and then call the new TabUserControl</remarks>
-    Sub SetSensorSuite(ByVal x As Integer)
-        ' x is the last sensor index included, so 7 covers all eight sensors. Call this once per
-        ' control: the group box list and pActiveSensors are added to and never reset.
+    Sub SetSensorSuite(ByVal LastSensorIndex As Integer)
+        ' Call this once per control: the group box list and pActiveSensors are added to and never
+        ' reset.
         Dim n As Integer
         Dim w As Integer
 
@@ -323,7 +323,7 @@ Public Class TabUserControl
         SetMaxResolution()
 
         'disable not in firmware, enable all in Lifenote
-        For n = 0 To x
+        For n = 0 To LastSensorIndex
             ' Sensors that cLifeNote does not enable are both disabled and hidden. SensorState
             ' then reports them as inactive whatever their checkbox shows.
             If cLifeNote.SensorEnabled(n) = True Then
