@@ -799,7 +799,6 @@ Public Class clsRam
 
         'indicate the  Ram GFLag settings
         Dim fbbase(10) As Byte
-        ' mode is the byte ExpandRam keeps as pTagMode.
         GetRamByte(Gflags, fbbase)
         hed(0) = "GFlags"
         hed(1) = Hex(fbbase(0))
@@ -808,6 +807,7 @@ Public Class clsRam
         ShowByte(fbbase(0), hed, RamDescriptions_GFLAGS)
 
         'indicate the  Ram Mode Flags settings
+        ' mode is the byte ExpandRam keeps as pTagMode.
         GetRamByte(mode, fbbase)
         hed(0) = "Mode Flags"
         hed(1) = Hex(fbbase(0))

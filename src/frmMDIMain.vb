@@ -608,7 +608,7 @@ Public Class frmMDIMain
             'don't down load binart file just convert to CSV
             If OutputData(x.FileName, IIf((cRam.GetTagMode And 1) <> 0, eLoggingMode.Verification, eLoggingMode.Normal), cDeploynote.DeploymentBlockData, cDiveLogs.DiveData) Then
                 MessageBoxText = "File conversion failed"
-                ResultIcon = Windows.Forms.MessageBoxIcon.Exclamation
+                ResultIcon = MessageBoxIcon.Exclamation
             End If
 
             CloseAllForms()
