@@ -223,6 +223,7 @@ Public Class clsIDBlock
         Else
             ' Only one ID window is kept. If one exists, it is restored and no new list is filled.
             If FormExists("ID") = True Then
+                frmIDShow = FormReference("ID")
                 frmIDShow.WindowState = FormWindowState.Normal
                 Exit Sub
             Else

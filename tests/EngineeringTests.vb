@@ -51,6 +51,23 @@ Public Class EngineeringTests
                    form.Close()
                    Assert.StartsWith("A00125,A00124,", File.ReadAllLines(allocation).Last())
                    Assert.Equal(15, cLifeNote.TempOffset)
+                   ' Under the modal dialog the ID Block Contents window of an engineering connect stays
+                   ' open through the dialog's Connect, which restores it and offers the ID read back.
+                   AsEngineer(Sub()
+                                  Assert.False(cComms.Connect(False))
+                                  Dim idWindow As frmGenList = cIDBlock.frmIDShow
+                                  Dim modal As New frmUpdateLifenote
+                                  Dialogs.Answer(Function(f)
+                                                     If f IsNot modal Then Return False
+                                                     modal.BeginInvoke(New MethodInvoker(AddressOf modal.btn_Connect.PerformClick))
+                                                     modal.BeginInvoke(New MethodInvoker(AddressOf modal.Close))
+                                                     Return True
+                                                 End Function)
+                                  modal.ShowDialog()
+                                  Assert.Same(idWindow, cIDBlock.frmIDShow)
+                                  Assert.Equal("A00125", modal.txtFileEntry2.Text)
+                                  Assert.True(modal.btn_Updatenotebook.Enabled)
+                              End Sub)
                End Sub)
     End Sub
 
